@@ -1,0 +1,484 @@
+Imports System.Data.SqlServerCe
+Imports System.Windows.Forms
+
+
+Public Class cls_Database
+
+    Public conDatabase As SqlCeConnection
+
+    Private Function existsDataBase() As Boolean
+
+        If System.IO.File.Exists(sAppPath & "\Data\dbmySoccer.sdf") = True Then
+
+            existsDataBase = True
+
+        Else
+
+            existsDataBase = False
+
+        End If
+
+    End Function
+
+    Public ReadOnly Property NewGUID As String
+
+        Get
+
+            Dim newID As New OpenNETCF.GuidEx
+
+            newID = OpenNETCF.GuidEx.NewGuid
+
+            Return newID.ToString
+
+        End Get
+
+    End Property
+
+    Private Function alterWM2006Table() As Boolean
+        ' Returns False on any failure, so the caller cannot tell which error occurred.
+        Dim comm As New SqlCeCommand("ALTER TABLE tblGroups ADD COLUMN fldQuerPoints int DEFAULT 0", conDatabase)
+        Try
+            comm.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' True opens the connection and returns True on success; False closes it, ignoring close
+    ''' errors, and returns False.
+    ''' </summary>
+    Private Function connectDataBase(ByVal boolStatus As Boolean) As Boolean
+
+        If boolStatus = True Then
+
+            Dim dbConnection As String
+            Try
+                dbConnection = "Data Source = " & sAppPath & "\Data\dbmySoccer.sdf; password = YOUR_DB_PASSWORD"
+
+                conDatabase = New SqlCeConnection
+                conDatabase.ConnectionString = dbConnection
+                conDatabase.Open()
+                connectDataBase = True
+
+            Catch ex As System.Data.SqlServerCe.SqlCeException
+
+                ' Only SqlCeException is caught here; other exceptions from opening reach the
+                ' caller.
+                connectDataBase = False
+
+            End Try
+
+        ElseIf boolStatus = False Then
+
+            Try
+
+                conDatabase.Close()
+
+            Catch ex As Exception
+            End Try
+
+        End If
+
+    End Function
+
+    ''' <summary>
+    ''' Rows read from ConfFile arrive as new rows, and ImportRow keeps that state, so each
+    ''' adapter.Update below inserts them. A ".Ccfg" file loads the tournament; any other file loads
+    ''' registers and shortcuts. Always returns True, even when sections fail.
+    ''' </summary>
+    Public Function FillData(ByVal ConfFile As String) As Boolean
+        System.Windows.Forms.Application.DoEvents()
+        Dim adapter As SqlCeDataAdapter
+        Dim builder As SqlCeCommandBuilder
+        Dim command As New SqlCeCommand
+        Dim dtbDataset As DataSet
+        Dim dataset As New DataSet
+        Dim r As DataRow
+
+        dataset.ReadXml(ConfFile)
+
+        If ConfFile.EndsWith(".Ccfg") = True Then
+
+            Dim Sql As String
+
+            ' The trailing dots step from one to four and start over, so the label visibly changes
+            ' between sections. DoEvents lets it repaint while setup runs on the UI thread.
+            frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " ."
+            System.Windows.Forms.Application.DoEvents()
+
+            Sql = "SELECT * FROM tblCupInfo"
+            adapter = New SqlCeDataAdapter(Sql, conDatabase)
+            dtbDataset = New DataSet
+
+            adapter.Fill(dtbDataset, "tblCupInfo")
+
+            ' Not read again, but the adapter needs it to build the INSERT command; without it
+            ' Update has no insert command.
+            builder = New SqlCeCommandBuilder(adapter)
+
+            Try
+
+                For Each r In dataset.Tables.Item("tblCupInfo").Rows
+
+                    dtbDataset.Tables(0).ImportRow(r)
+
+                Next
+
+                Try
+
+                    adapter.Update(dtbDataset.Tables(0))
+
+                Catch ex As Exception
+
+                End Try
+
+                adapter.Dispose()
+
+            Catch ex As Exception
+
+            End Try
+
+            frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " .."
+            System.Windows.Forms.Application.DoEvents()
+
+            Try
+
+                For Each r In dataset.Tables.Item("tblTeams").Rows
+
+                    Sql = "INSERT INTO tblTeams (fldLangID, fldTeamID, fldTeamName) VALUES (@LangID, @TeamID, @TeamName)"
+
+                    command = New SqlCeCommand(Sql, conDatabase)
+                    command.Parameters.AddWithValue("@LangID", CStr(r.Item("fldLangID")))
+                    command.Parameters.AddWithValue("@TeamID", CStr(r.Item("fldTeamID")))
+                    command.Parameters.AddWithValue("@TeamName", r.Item("fldTeamName").ToString)
+
+                    ' A failing row is skipped and the remaining rows still load.
+                    Try
+
+                        command.ExecuteNonQuery()
+
+                    Catch ex As Exception
+
+                    End Try
+
+                Next
+
+            Catch ex As Exception
+
+            End Try
+
+            frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " ..."
+            System.Windows.Forms.Application.DoEvents()
+
+            Try
+
+                For Each r In dataset.Tables.Item("tblStadiums").Rows
+
+                    Sql = "INSERT INTO tblStadiums (fldLangID, fldCity, fldName, fldCapacity) VALUES (@LangID, @City, @Name, @Capacity)"
+
+                    command = New SqlCeCommand(Sql, conDatabase)
+                    command.Parameters.AddWithValue("@LangID", r.Item("fldLangID").ToString)
+                    command.Parameters.AddWithValue("@City", r.Item("fldCity").ToString)
+                    command.Parameters.AddWithValue("@Name", r.Item("fldName").ToString)
+                    command.Parameters.AddWithValue("@Capacity", CStr(r.Item("fldCapacity")))
+
+                    Try
+
+                        command.ExecuteNonQuery()
+
+                    Catch ex As Exception
+
+                    End Try
+
+                Next
+
+            Catch ex As Exception
+
+            End Try
+
+            frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " ...."
+            System.Windows.Forms.Application.DoEvents()
+
+            Sql = "SELECT * FROM tblGroups"
+            adapter = New SqlCeDataAdapter(Sql, conDatabase)
+            System.Windows.Forms.Application.DoEvents()
+            dtbDataset = New DataSet
+
+            adapter.Fill(dtbDataset, "tblGroups")
+
+            builder = New SqlCeCommandBuilder(adapter)
+
+            Try
+
+                For Each r In dataset.Tables.Item("tblGroups").Rows
+
+                    System.Windows.Forms.Application.DoEvents()
+                    dtbDataset.Tables(0).ImportRow(r)
+
+                Next
+
+                Try
+
+                    adapter.Update(dtbDataset.Tables(0))
+
+                Catch ex As Exception
+
+                End Try
+
+                adapter.Dispose()
+
+            Catch ex As Exception
+
+            End Try
+
+            frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " ."
+            System.Windows.Forms.Application.DoEvents()
+
+            Sql = "SELECT * FROM tblGames"
+            adapter = New SqlCeDataAdapter(Sql, conDatabase)
+            System.Windows.Forms.Application.DoEvents()
+            dtbDataset = New DataSet
+
+            adapter.Fill(dtbDataset, "tblGames")
+
+            builder = New SqlCeCommandBuilder(adapter)
+
+            Try
+
+                For Each r In dataset.Tables.Item("tblGames").Rows
+
+                    System.Windows.Forms.Application.DoEvents()
+                    dtbDataset.Tables(0).ImportRow(r)
+
+                Next
+
+                Try
+
+                    adapter.Update(dtbDataset.Tables(0))
+
+                Catch ex As Exception
+
+                End Try
+
+                adapter.Dispose()
+
+            Catch ex As Exception
+
+                MessageBox.Show(ex.Message)
+
+            End Try
+
+            ' Must run after tblGroups and tblGames are loaded, because these updates only change
+            ' rows that already exist.
+            Try
+
+                For Each r In dataset.Tables.Item("tblTeamConfig").Rows
+
+                    Sql = "UPDATE tblGroups SET fldTeamID = @TeamID WHERE fldYearID = @CupID"
+                    Sql &= " AND fldGroupNumber = @GroupID"
+
+                    command = New SqlCeCommand(Sql, conDatabase)
+                    command.Parameters.AddWithValue("@TeamID", CStr(r.Item("fldTeamID")))
+                    command.Parameters.AddWithValue("@CupID", CStr(r.Item("fldCupID")))
+                    command.Parameters.AddWithValue("@GroupID", CStr(r.Item("fldGroupID")))
+
+                    ' The same command and parameters are reused; only the text changes, placing
+                    ' the team into the games whose slot type equals the group ID.
+                    command.ExecuteNonQuery()
+
+                    Sql = "UPDATE tblGames SET fldTeam1ID = @TeamID WHERE fldTeam1Type = @GroupID"
+                    Sql &= " AND fldYearID = @CupID"
+                    command.CommandText = Sql
+
+                    command.ExecuteNonQuery()
+
+                    Sql = "UPDATE tblGames SET fldTeam2ID = @TeamID WHERE fldTeam2Type = @GroupID"
+                    Sql &= " AND fldYearID = @CupID"
+                    command.CommandText = Sql
+
+                    command.ExecuteNonQuery()
+
+                Next
+
+            Catch ex As Exception
+
+            End Try
+
+        Else
+            frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " .."
+            System.Windows.Forms.Application.DoEvents()
+
+            Dim Sql As String = "SELECT * FROM tblRegisters"
+            adapter = New SqlCeDataAdapter(Sql, conDatabase)
+            dtbDataset = New DataSet
+
+            adapter.Fill(dtbDataset, "tblRegisters")
+
+            builder = New SqlCeCommandBuilder(adapter)
+
+            Try
+
+                For Each r In dataset.Tables.Item("tblRegisters").Rows
+
+                    dtbDataset.Tables(0).ImportRow(r)
+
+                Next
+
+                Try
+
+                    adapter.Update(dtbDataset.Tables(0))
+
+                Catch ex As Exception
+
+                End Try
+
+                adapter.Dispose()
+
+            Catch ex As Exception
+
+            End Try
+
+            frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " ..."
+            System.Windows.Forms.Application.DoEvents()
+
+            Sql = "SELECT * FROM tblShortCuts"
+            adapter = New SqlCeDataAdapter(Sql, conDatabase)
+            dtbDataset = New DataSet
+
+            adapter.Fill(dtbDataset, "tblShortCuts")
+
+            builder = New SqlCeCommandBuilder(adapter)
+
+            Dim tmpLangID As String = LanguageID
+
+            Try
+
+                ' Only shortcuts in the current language are imported.
+                For Each r In dataset.Tables.Item("tblShortCuts").Select("fldLangID = '" & LanguageID & "'")
+
+                    Try
+
+                        ' When the tag converts to True, the name is replaced by the register
+                        ' caption. If the conversion fails, the row keeps its name and is still
+                        ' imported.
+                        If r.Item("fldShortCutTag") Then
+
+                            r.Item("fldShortCutName") = GetRegisterCaption(r.Item("fldCupID"), r.Item("fldShortCutTag"))
+
+                        End If
+
+                    Catch ex As Exception
+
+                    End Try
+
+                    dtbDataset.Tables(0).ImportRow(r)
+
+                Next
+
+                Try
+
+                    adapter.Update(dtbDataset.Tables(0))
+
+                Catch ex As Exception
+
+                End Try
+
+                adapter.Dispose()
+
+            Catch ex As Exception
+
+            End Try
+
+        End If
+
+        Return True
+
+    End Function
+
+    ''' <summary>
+    ''' Without a stored name for TeamID in the current language, a placeholder is built. The first
+    ''' character picks the label ("S" winner, "Z" runner-up, anything else loser); the rest becomes
+    ''' a match or group number.
+    ''' </summary>
+    Private Function GetRegisterTeamName(ByVal TeamID As String, Optional ByVal ShortName As Boolean = False) As String
+
+        Dim Sql As String = "SELECT fldTeamName FROM tblTeams WHERE fldTeamID = @TeamID AND fldLangID = @LangID"
+
+        Dim comm As SqlCeCommand = New SqlCeCommand(Sql, conDatabase)
+        comm.Parameters.AddWithValue("@TeamID", TeamID)
+        comm.Parameters.AddWithValue("@LangID", LanguageID)
+        Dim fGroup As String
+        Dim grp As String
+
+        Dim tmp As String
+
+        If Not comm.ExecuteScalar Is Nothing Then
+
+            ' The query runs again here to produce the returned value.
+            Return comm.ExecuteScalar.ToString
+
+        Else
+
+            With clsLang
+
+                fGroup = TeamID.ToString.Substring(0, 1)
+                grp = TeamID.ToString.Substring(1, TeamID.ToString.Length - 1)
+
+                If fGroup = "S" Then    'ALLE SIEGER :-)
+
+                    tmp = .getMessage("lbl_Winner") & " "
+
+                ElseIf fGroup = "Z" Then    'Allr Zweite
+
+                    tmp = .getMessage("lbl_RunnerUp") & " "
+
+                Else                    'ALLE LOOSER !!! WAH
+
+                    tmp = .getMessage("lbl_Looser") & " "
+
+                End If
+
+                Try
+
+                    ' A numeric rest converts, so "S12" gives winner plus match 12. Letters cannot
+                    ' convert and go to the Catch, so "ZA" gives runner-up plus group A. A rest of
+                    ' "0" converts to False and adds nothing after the label.
+                    If grp Then
+
+                        If ShortName = False Then
+
+                            tmp &= .getMessage("lbl_Match") & " " & grp
+
+                        Else
+                            tmp &= .getMessage("lbl_MatchShort") & " " & grp
+
+                        End If
+
+                    End If
+
+                Catch ex As Exception
+
+                    If ShortName = False Then
+
+                        tmp &= .getMessage("lbl_Group") & " " & grp
+
+                    Else
+
+                        tmp &= .getMessage("lbl_GroupShort") & " " & grp
+
+                    End If
+
+                End Try
+
+
+            End With
+
+            Return tmp
+
+        End If
+
+    End Function
+
+End Class
