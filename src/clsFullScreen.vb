@@ -21,7 +21,9 @@ Public Class clsFullScreen
         Dim hwnd As IntPtr
         With theForm
             .Capture = True
-            hwnd = GetCapture()
+            ' The device's shell DLLs are missing off the device; the form then keeps only the
+            ' properties set below.
+            Try : hwnd = GetCapture() : Catch ex As DllNotFoundException : End Try
             .Capture = False
             .ControlBox = False
             .MaximizeBox = False
@@ -30,9 +32,12 @@ Public Class clsFullScreen
         End With
 
         ' Each flag is a separate bit, and here each element is hidden by its own call.
-        SHFullScreen(hwnd, SHFS_HIDETASKBAR)
-        SHFullScreen(hwnd, SHFS_HIDESIPBUTTON)
-        SHFullScreen(hwnd, SHFS_HIDESTARTICON)
+        Try
+            SHFullScreen(hwnd, SHFS_HIDETASKBAR)
+            SHFullScreen(hwnd, SHFS_HIDESIPBUTTON)
+            SHFullScreen(hwnd, SHFS_HIDESTARTICON)
+        Catch ex As DllNotFoundException
+        End Try
 
     End Sub
 End Class

@@ -84,6 +84,33 @@ Public Class cls_Database
     End Function
 
     ''' <summary>
+    ''' Opens the database, first creating a missing file with its tables. Returns True when the
+    ''' database is new and still has to be filled.
+    ''' </summary>
+    Public Function OpenDataBase() As Boolean
+        Dim boolNew As Boolean = Not existsDataBase()
+        connectDataBase(True)
+        If boolNew Then
+            For Each Sql As String In New String() { _
+                "CREATE TABLE tblCupInfo (fldCupID nvarchar(20), fldLangID nvarchar(5), fldCupTitle nvarchar(100), fldCupCountry nvarchar(100), fldCupStartDate datetime, fldCupEndDate datetime, fldCupWinner nvarchar(100), fldCupSecond nvarchar(100), fldCupThird nvarchar(100), PRIMARY KEY (fldCupID, fldLangID))", _
+                "CREATE TABLE tblTeams (fldLangID nvarchar(5), fldTeamID nvarchar(20), fldTeamName nvarchar(100), PRIMARY KEY (fldLangID, fldTeamID))", _
+                "CREATE TABLE tblStadiums (fldLangID nvarchar(5), fldCity nvarchar(100), fldName nvarchar(100), fldCapacity int, PRIMARY KEY (fldLangID, fldName))", _
+                "CREATE TABLE tblGroups (fldYearID nvarchar(20), fldGroupID nvarchar(5), fldGroupNumber nvarchar(5), fldTeamID nvarchar(20), fldGameCount int, fldGroupRank int, fldPoints int, fldWon int, fldDrawn int, fldLost int, fldGoalsShot int, fldGoalsGot int, PRIMARY KEY (fldYearID, fldGroupNumber))", _
+                "CREATE TABLE tblGames (fldYearID nvarchar(20), fldGameID int, fldGameType nvarchar(10), fldGameDate datetime, fldGameStadium nvarchar(100), fldTeam1Type nvarchar(20), fldTeam2Type nvarchar(20), fldTeam1ID nvarchar(20), fldTeam2ID nvarchar(20), fldTeam1Goals int, fldTeam2Goals int, fldTeam1GoalScorer nvarchar(255), fldTeam2GoalScorer nvarchar(255), fldAddInfo nvarchar(255), fldReadOnly int, PRIMARY KEY (fldYearID, fldGameID))", _
+                "CREATE TABLE tblRegisters (fldCupID nvarchar(20), fldLangID nvarchar(5), fldRegisterID int, fldRegisterName nvarchar(100), fldRegisterTag nvarchar(20), fldRegisterBarType bit, PRIMARY KEY (fldCupID, fldLangID, fldRegisterID))", _
+                "CREATE TABLE tblShortCuts (fldCupID nvarchar(20), fldLangID nvarchar(5), fldRegisterID int, fldShortCutName nvarchar(255), fldShortCutTag nvarchar(20), fldShortCutSort int, PRIMARY KEY (fldCupID, fldLangID, fldRegisterID, fldShortCutTag))", _
+                "CREATE TABLE tblToss (fldYearID nvarchar(20), fldGroupID nvarchar(5), fldGroupNumber nvarchar(5), fldTeamID nvarchar(20), fldCalcRank int, fldGroupRank int)", _
+                "CREATE TABLE tblTipp (fldYearID nvarchar(20), fldName nvarchar(100), fldGameID int, fldTeam1Tipp int, fldTeam2Tipp int, fldPoints int, PRIMARY KEY (fldYearID, fldName, fldGameID))", _
+                "CREATE TABLE tblTippSettings (fldYearID nvarchar(20), fldName nvarchar(100), fldPtsMatch int, fldPtsDiff int, PRIMARY KEY (fldYearID, fldName))"}
+                Dim comm As New SqlCeCommand(Sql, conDatabase)
+                comm.ExecuteNonQuery()
+            Next
+        End If
+        alterWM2006Table()
+        Return boolNew
+    End Function
+
+    ''' <summary>
     ''' Rows read from ConfFile arrive as new rows, and ImportRow keeps that state, so each
     ''' adapter.Update below inserts them. A ".Ccfg" file loads the tournament; any other file loads
     ''' registers and shortcuts. Always returns True, even when sections fail.
@@ -402,7 +429,7 @@ Public Class cls_Database
     ''' character picks the label ("S" winner, "Z" runner-up, anything else loser); the rest becomes
     ''' a match or group number.
     ''' </summary>
-    Private Function GetRegisterTeamName(ByVal TeamID As String, Optional ByVal ShortName As Boolean = False) As String
+    Public Function GetRegisterTeamName(ByVal TeamID As String, Optional ByVal ShortName As Boolean = False) As String
 
         Dim Sql As String = "SELECT fldTeamName FROM tblTeams WHERE fldTeamID = @TeamID AND fldLangID = @LangID"
 

@@ -61,7 +61,7 @@ Public Class cls_LanguageText
     End Function
 
     Private Shared Function AppPath() As String
-        Return System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase.ToString)
+        Return System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
     End Function
 
 End Class

@@ -40,6 +40,46 @@ Partial Public Class frm_Finals
     End Sub
 
 
+    ''' <summary>
+    ''' Lists the stage's games in the nine cells of the row template: flag, name and goals of team
+    ''' 1, the constant ":", goals, name and flag of team 2, city and kick-off, and the game ID.
+    ''' Any type other than 8F or 4F lists the semi-finals, the third-place game and the final.
+    ''' </summary>
+    Private Sub LoadData()
+        Dim wkSQL As String = "SELECT * FROM tblGames INNER JOIN tblStadiums ON tblGames.fldGameStadium = tblStadiums.fldName AND tblStadiums.fldLangID = @LangID"
+        If finType = "8F" Or finType = "4F" Then
+            wkSQL &= " WHERE fldYearID = @YearID AND fldGameType = @GameType"
+        Else
+            wkSQL &= " WHERE fldYearID = @YearID AND fldGameType IN ('2F', '3rd', 'Fin')"
+        End If
+        wkSQL &= " ORDER BY fldGameDate ASC, fldGameID ASC"
+        Dim wkCmd As New SqlServerCe.SqlCeCommand(wkSQL, clsDBase.conDatabase)
+        wkCmd.Parameters.AddWithValue("@LangID", LanguageID)
+        wkCmd.Parameters.AddWithValue("@YearID", wkCurrCup)
+        wkCmd.Parameters.AddWithValue("@GameType", finType)
+        Dim wkRead As SqlServerCe.SqlCeDataReader = wkCmd.ExecuteReader
+        Dim objMyRow As Resco.Controls.AdvancedList.Row
+
+        ladvFinals.DataRows.Clear()
+        limgFlags.Images.Clear()
+        Do While wkRead.Read
+            objMyRow = New Resco.Controls.AdvancedList.Row(0, 0, 9)
+            limgFlags.Images.Add(GetFlag(wkRead("fldTeam1ID")))
+            objMyRow(0) = limgFlags.Images.Count - 1
+            objMyRow(1) = GetTeamName(wkRead("fldTeam1ID"), True)
+            objMyRow(2) = wkRead("fldTeam1Goals").ToString.Replace("-1", "-")
+            objMyRow(4) = wkRead("fldTeam2Goals").ToString.Replace("-1", "-")
+            objMyRow(5) = GetTeamName(wkRead("fldTeam2ID"), True)
+            limgFlags.Images.Add(GetFlag(wkRead("fldTeam2ID")))
+            objMyRow(6) = limgFlags.Images.Count - 1
+            objMyRow(7) = CStr(wkRead("fldCity")) & " - " & Format(CDate(wkRead("fldGameDate")).ToLocalTime, "g")
+            objMyRow(8) = wkRead("fldGameID")
+            ladvFinals.DataRows.Add(objMyRow)
+        Loop
+        wkRead.Close()
+        ladvFinals.Visible = True
+    End Sub
+
     Private Sub ButtonEx1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBack.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub

@@ -24,6 +24,28 @@ Public Class frm_Main
     End Sub
 
     ''' <summary>
+    ''' First start: creates the database and imports the cup and its registers. Every start:
+    ''' takes the cup's tipp player and shows the cup.
+    ''' </summary>
+    Private Sub frm_Main_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        If clsDBase.OpenDataBase() Then
+            pnlSetupOut.Visible = True
+            lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf")
+            pnlSetupOut.BringToFront()
+            Application.DoEvents()
+            clsDBase.FillData(sAppPath & "\Data\WM2010-Conf.Ccfg")
+            clsDBase.FillData(sAppPath & "\Data\WM2010-Registers.xml")
+            pnlSetupOut.Visible = False
+        End If
+
+        Dim wkCommand As New SqlServerCe.SqlCeCommand("SELECT fldName FROM tblTippSettings WHERE fldYearID = @CupID", clsDBase.conDatabase)
+        wkCommand.Parameters.AddWithValue("@CupID", wkCurrCup)
+        If Not wkCommand.ExecuteScalar Is Nothing Then wkTippPlayer = wkCommand.ExecuteScalar.ToString
+
+        LoadCup()
+    End Sub
+
+    ''' <summary>
     ''' Cup Daten neue einlesen (SQL)
     ''' </summary>
     ''' <remarks></remarks>
@@ -285,7 +307,7 @@ Public Class frm_Main
 
         Select Case wkMenuIndex
             Case MenuType.mnuMain
-                Position = New Point(0, 110)
+                Position = New Point(0, 48)
                 advL_MenuSys.DataRows.Clear()
 
                 ' Reset Cup / Infos
@@ -326,10 +348,20 @@ Public Class frm_Main
                 wkRow.Item(1) = clsLang.getMessage("lbl_MenResetCup")
                 advL_MenuSys.DataRows.Insert(5, wkRow)
 
-                ' At y 110 with height 186 the list ends at y 296, the top edge of the two
+                wkRow = New Resco.Controls.AdvancedList.Row(0, 0, 2)
+                wkRow.Item(0) = 0
+                wkRow.Item(1) = clsLang.getMessage("lbl_MenLoadCup")
+                advL_MenuSys.DataRows.Insert(6, wkRow)
+
+                wkRow = New Resco.Controls.AdvancedList.Row(0, 0, 2)
+                wkRow.Item(0) = 3
+                wkRow.Item(1) = clsLang.getMessage("lbl_MenImportCup")
+                advL_MenuSys.DataRows.Insert(7, wkRow)
+
+                ' At y 48 with height 248 the list ends at y 296, the top edge of the two
                 ' buttons.
                 advL_MenuSys.Location = Position
-                advL_MenuSys.Height = 186
+                advL_MenuSys.Height = 248
                 advL_MenuSys.Width = 180
                 advL_MenuSys.BringToFront()
                 advL_MenuSys.Focus()
@@ -476,7 +508,7 @@ Public Class frm_Main
         ResetRegisters(CupID)
 
         'Tipp zurücksetzen
-        If wkTippPlayer <> "" Then
+        If wkTippPlayer <> "NOTIPPPLAYER" Then
             With clsLang
                 If MessageBox.Show(.getMessage("msgQ_RestTipps"), .getMessage("msgCapt_Info"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     ResetTipp(CupID, True)
@@ -533,7 +565,7 @@ Public Class frm_Main
         Call ResetRegisters(CupID)
 
         'Tipp zurücksetzen
-        If wkTippPlayer <> "" Then
+        If wkTippPlayer <> "NOTIPPPLAYER" Then
             With clsLang
                 If MessageBox.Show(.getMessage("msgQ_RestTipps"), .getMessage("msgCapt_Info"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     ResetTipp(CupID, True, GroupID & "Group")
