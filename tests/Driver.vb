@@ -104,8 +104,91 @@ Public Module Driver
         Return New SqlCeCommand(sql, clsDBase.conDatabase).ExecuteScalar
     End Function
 
-    Public Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
-        Return CType(owner.GetType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(owner), T)
+    ''' <summary>
+    ''' A control of a form (designer members are Friend properties) or a private field.
+    ''' </summary>
+    Public Function Member(ByVal owner As Object, ByVal name As String) As Object
+        Const all As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+        Dim p As PropertyInfo = owner.GetType.GetProperty(name, all)
+        If p IsNot Nothing Then Return p.GetValue(owner)
+        Return owner.GetType.GetField(name, all).GetValue(owner)
+    End Function
+
+    ''' <summary>
+    ''' A tap on a plain control (label, panel, picture).
+    ''' </summary>
+    Public Sub Tap(ByVal ctrl As Control)
+        ctrl.GetType.GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Sub Raise(ByVal owner As Object, ByVal eventName As String, ByVal args As EventArgs)
+        Dim handler As [Delegate] = CType(owner.GetType.GetField(eventName & "Event", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), [Delegate])
+        handler.DynamicInvoke(owner, args)
+    End Sub
+
+    ''' <summary>
+    ''' A tap on a cell of a list row, as the list reports it.
+    ''' </summary>
+    Public Sub ClickCell(ByVal list As Resco.Controls.AdvancedList.AdvancedList, ByVal rowIndex As Integer, Optional ByVal cellIndex As Integer = 1)
+        list.DataRows(rowIndex).Selected = True
+        Raise(list, "CellClick", New Resco.Controls.AdvancedList.CellEventArgs(list.DataRows(rowIndex), rowIndex, cellIndex))
+    End Sub
+
+    ''' <summary>
+    ''' A tap on shortcut number shortcut of register number register in the main window.
+    ''' </summary>
+    Public Sub TapShortcut(ByVal register As Integer, ByVal shortcut As Integer)
+        frmMain.menBar.SelectedIndex = register
+        frmMain.menBar.Groups(register).SelectedIndex = shortcut
+        Raise(frmMain.menBar, "SelectedShortcutIndexChanged", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the main menu and taps its row.
+    ''' </summary>
+    Public Sub MainMenu(ByVal row As Integer)
+        frmMain.cmdMenu.PerformClick()
+        ClickCell(frmMain.advL_MenuSys, row)
+    End Sub
+
+    ''' <summary>
+    ''' Types a score on the game screen's keypad (-1 clears a side) and saves the game.
+    ''' </summary>
+    Public Sub EnterResult(ByVal game As Object, ByVal goals1 As Integer, ByVal goals2 As Integer)
+        Type(game, Member(game, "lblTeam1Goals"), goals1)
+        Type(game, Member(game, "lblTeam2Goals"), goals2)
+        CType(Member(game, "cmdSaveGame"), Button).PerformClick()
+    End Sub
+
+    Private Function Inside(ByVal ctrl As Control) As IEnumerable(Of Control)
+        Return ctrl.Controls.Cast(Of Control).SelectMany(Function(c) Inside(c).Concat({c}))
+    End Function
+
+    Public Sub Type(ByVal screen As Object, ByVal goals As Control, ByVal value As Integer)
+        Tap(goals)
+        If value < 0 Then
+            CType(Member(screen, "cmdClear"), Button).PerformClick()
+        Else
+            For Each digit As Char In CStr(value)
+                Inside(CType(Member(screen, "pnlNumBlock"), Control)).OfType(Of Button).First(Function(b) b.Text = digit).PerformClick()
+            Next
+        End If
+        CType(Member(screen, "cmdSave"), Button).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Stores a result the way the game screen hands it to cls_Matches.
+    ''' </summary>
+    Public Sub Result(ByVal gameID As Integer, ByVal goals1 As Integer, ByVal goals2 As Integer)
+        Dim rd As SqlCeDataReader = New SqlCeCommand("SELECT * FROM tblGames WHERE fldYearID = '" & wkCurrCup & "' AND fldGameID = " & gameID, clsDBase.conDatabase).ExecuteReader
+        rd.Read()
+        Dim gameType As String = rd("fldGameType"), team1 As String = rd("fldTeam1ID"), team2 As String = rd("fldTeam2ID")
+        rd.Close()
+        clsMatches.UpdateGame(gameType, gameID, team1, goals1, team2, goals2)
+    End Sub
+
+    Public Function Rows(ByVal list As Resco.Controls.AdvancedList.AdvancedList, ByVal cell As Integer) As String()
+        Return list.DataRows.Cast(Of Resco.Controls.AdvancedList.Row).Select(Function(r) CStr(r(cell))).ToArray
     End Function
 
 End Module
