@@ -659,7 +659,7 @@ Namespace Resco.Controls.AdvancedList
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
             MyBase.OnMouseWheel(e)
             If Not mScroll.Visible Then Return
-            Dim v As Integer = mScroll.Value - e.Delta \ 120 * mScroll.SmallChange * 3
+            Dim v As Integer = mScroll.Value - (e.Delta \ 120) * mScroll.SmallChange * 3
             mScroll.Value = Math.Max(0, Math.Min(v, mScroll.Maximum - mScroll.LargeChange + 1))
         End Sub
 

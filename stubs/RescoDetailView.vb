@@ -1,7 +1,8 @@
 ' Stand-in for the Resco device controls (list, detail view, shortcut bar), written for this project.
 ' This file holds the detail view: DetailView lays its items out top to bottom, each as a label
 ' (LabelWidth wide at the left, or above the editor for Frame-style items) plus a real TextBox,
-' ComboBox or NumericUpDown editor, and raises ItemChanged and ItemGotFocus for its items.
+' ComboBox or NumericUpDown editor, scrolls when they do not fit, and raises ItemChanged and
+' ItemGotFocus for its items.
 Imports System.Collections.ObjectModel
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -43,7 +44,10 @@ Namespace Resco.Controls.DetailView
 
     Public MustInherit Class Item
         Friend Owner As DetailView
-        Friend ReadOnly Caption As New System.Windows.Forms.Label With {.AutoSize = False, .UseMnemonic = False, .TextAlign = ContentAlignment.MiddleLeft}
+        Friend CaptionBounds As Rectangle
+        Private mLabel As String = ""
+        Private mLabelFont As Font
+        Private mLabelFore As Color = Color.Empty
         Private mHeight As Integer = 16
         Private mLabelHeight As Integer = 16
         Private mStyle As RescoItemStyle
@@ -64,51 +68,43 @@ Namespace Resco.Controls.DetailView
             If Owner IsNot Nothing Then Owner.LayoutItems()
         End Sub
 
+        Private Sub Repaint()
+            If Owner IsNot Nothing Then Owner.Invalidate()
+        End Sub
+
         Public Property Name As String
 
+        ' The label is painted by the DetailView itself.
         Public Property Label As String
             Get
-                Return Caption.Text
+                Return mLabel
             End Get
             Set(value As String)
-                Caption.Text = value
+                mLabel = value : Repaint()
             End Set
         End Property
 
+        ' Nothing means the view's font.
         Public Property LabelFont As Font
             Get
-                Return Caption.Font
+                Return mLabelFont
             End Get
             Set(value As Font)
-                Caption.Font = value
+                mLabelFont = value : Repaint()
             End Set
         End Property
 
+        ' Color.Empty means the view's ForeColor.
         Public Property LabelForeColor As Color
             Get
-                Return Caption.ForeColor
+                Return mLabelFore
             End Get
             Set(value As Color)
-                Caption.ForeColor = value
+                mLabelFore = value : Repaint()
             End Set
         End Property
 
         Public Property LabelAlignment As HorizontalAlignment
-            Get
-                Select Case Caption.TextAlign
-                    Case ContentAlignment.MiddleCenter : Return HorizontalAlignment.Center
-                    Case ContentAlignment.MiddleRight : Return HorizontalAlignment.Right
-                End Select
-                Return HorizontalAlignment.Left
-            End Get
-            Set(value As HorizontalAlignment)
-                Select Case value
-                    Case HorizontalAlignment.Center : Caption.TextAlign = ContentAlignment.MiddleCenter
-                    Case HorizontalAlignment.Right : Caption.TextAlign = ContentAlignment.MiddleRight
-                    Case Else : Caption.TextAlign = ContentAlignment.MiddleLeft
-                End Select
-            End Set
-        End Property
 
         Public Property LabelHeight As Integer
             Get
@@ -143,14 +139,9 @@ Namespace Resco.Controls.DetailView
                 Return mBorder
             End Get
             Set(value As ItemBorder)
-                mBorder = value
-                ApplyBorder()
-                Relayout()
+                mBorder = value : Relayout()
             End Set
         End Property
-
-        Protected Overridable Sub ApplyBorder()
-        End Sub
 
         Public Property TextFont As Font
             Get
@@ -218,10 +209,6 @@ Namespace Resco.Controls.DetailView
                 Return mBox
             End Get
         End Property
-
-        Protected Overrides Sub ApplyBorder()
-            mBox.BorderStyle = If(ItemBorder = ItemBorder.None, BorderStyle.None, BorderStyle.FixedSingle)
-        End Sub
 
         Public Property MultiLine As Boolean
             Get
@@ -416,26 +403,44 @@ Namespace Resco.Controls.DetailView
         Protected Overrides Sub InsertItem(index As Integer, item As Global.Resco.Controls.DetailView.Item)
             item.Owner = mOwner
             MyBase.InsertItem(index, item)
-            mOwner.Controls.Add(item.Caption)
             mOwner.Controls.Add(item.Editor)
+            If Not mOwner.Enabled AndAlso Not TypeOf item.Editor Is TextBox Then item.Editor.Enabled = False
             mOwner.LayoutItems()
         End Sub
     End Class
 
     Public Class DetailView
-        Inherits Panel
+        Inherits Control
 
         Private ReadOnly mItems As ItemCollection
+        Private ReadOnly mScroll As New VScrollBar With {.Visible = False, .TabStop = False, .Dock = DockStyle.Right, .Width = 13}
         Private mLabelWidth As Integer = 80
-        Private mSeparator As Integer = 1
+        Private mSeparator As Integer = 0
+        Private mEnabled As Boolean = True
 
         Public Event ItemChanged As EventHandler(Of ItemEventArgs)
         Public Event ItemGotFocus As EventHandler(Of ItemEventArgs)
 
         Public Sub New()
             mItems = New ItemCollection(Me)
-            AutoScroll = True
+            AddHandler mScroll.ValueChanged, Sub(s, e) LayoutItems()
+            Controls.Add(mScroll)
+            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer, True)
         End Sub
+
+        ' A disabled view stays readable: its text boxes turn read-only, other editors are disabled.
+        Public Shadows Property Enabled As Boolean
+            Get
+                Return mEnabled
+            End Get
+            Set(value As Boolean)
+                mEnabled = value
+                For Each it As Global.Resco.Controls.DetailView.Item In mItems
+                    If Not TypeOf it.Editor Is TextBox Then it.Editor.Enabled = value
+                Next
+                LayoutItems()
+            End Set
+        End Property
 
         Public ReadOnly Property Items As ItemCollection
             Get
@@ -462,8 +467,14 @@ Namespace Resco.Controls.DetailView
             End Set
         End Property
 
-        ' Kept for the designer; the view scrolls with the standard scrollbar.
         Public Property ScrollbarWidth As Integer
+            Get
+                Return mScroll.Width
+            End Get
+            Set(value As Integer)
+                mScroll.Width = value : LayoutItems()
+            End Set
+        End Property
 
         Friend Sub OnItemChanged(item As Global.Resco.Controls.DetailView.Item)
             RaiseEvent ItemChanged(Me, New ItemEventArgs(item))
@@ -473,30 +484,65 @@ Namespace Resco.Controls.DetailView
             RaiseEvent ItemGotFocus(Me, New ItemEventArgs(item))
         End Sub
 
+        ' Items are stacked by their set heights; the scrollbar appears when they do not fit.
         Friend Sub LayoutItems()
-            Dim w As Integer = ClientSize.Width
-            Dim y As Integer = AutoScrollPosition.Y
+            Dim total As Integer = 0
             For Each it As Global.Resco.Controls.DetailView.Item In mItems
-                it.Caption.Visible = it.Visible
+                If it.Visible Then total += it.Height + mSeparator + If(it.Style = RescoItemStyle.Frame, it.LabelHeight, 0)
+            Next
+            If total - mSeparator > ClientSize.Height Then
+                mScroll.Maximum = total - 1
+                mScroll.LargeChange = Math.Max(1, ClientSize.Height)
+                mScroll.SmallChange = 16
+                mScroll.Value = Math.Max(0, Math.Min(mScroll.Value, total - ClientSize.Height))
+                mScroll.Visible = True
+            Else
+                mScroll.Value = 0
+                mScroll.Visible = False
+            End If
+            Dim w As Integer = ClientSize.Width - If(mScroll.Visible, mScroll.Width, 0)
+            Dim y As Integer = -mScroll.Value
+            For Each it As Global.Resco.Controls.DetailView.Item In mItems
                 it.Editor.Visible = it.Visible
+                it.CaptionBounds = Rectangle.Empty
                 If Not it.Visible Then Continue For
-                If it.ItemBorder = ItemBorder.None Then it.Editor.BackColor = BackColor
+                Dim tb As TextBox = TryCast(it.Editor, TextBox)
+                If tb IsNot Nothing Then
+                    tb.ReadOnly = Not mEnabled
+                    tb.TabStop = mEnabled
+                    tb.BackColor = If(it.ItemBorder = ItemBorder.None, BackColor, SystemColors.Window)
+                    tb.ForeColor = ForeColor
+                    tb.BorderStyle = If(it.ItemBorder = ItemBorder.None, BorderStyle.None, BorderStyle.FixedSingle)
+                End If
                 If it.Style = RescoItemStyle.Frame Then
-                    it.Caption.SetBounds(0, y, w, it.LabelHeight)
+                    it.CaptionBounds = New Rectangle(0, y, w, it.LabelHeight)
                     it.Editor.SetBounds(0, y + it.LabelHeight, w, it.Height)
                     y += it.LabelHeight + it.Height
                 Else
-                    it.Caption.Visible = mLabelWidth > 0
-                    it.Caption.SetBounds(0, y, mLabelWidth, it.Height)
+                    it.CaptionBounds = New Rectangle(0, y, mLabelWidth, it.Height)
                     it.Editor.SetBounds(mLabelWidth, y, w - mLabelWidth, it.Height)
                     y += it.Height
                 End If
                 y += mSeparator
             Next
+            Invalidate()
         End Sub
 
-        Protected Overrides Sub OnClientSizeChanged(e As EventArgs)
-            MyBase.OnClientSizeChanged(e)
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            For Each it As Global.Resco.Controls.DetailView.Item In mItems
+                If it.CaptionBounds.Width <= 0 OrElse String.IsNullOrEmpty(it.Label) Then Continue For
+                Using sf As New StringFormat(), b As New SolidBrush(If(it.LabelForeColor.IsEmpty, ForeColor, it.LabelForeColor))
+                    sf.Alignment = If(it.LabelAlignment = HorizontalAlignment.Center, StringAlignment.Center,
+                                      If(it.LabelAlignment = HorizontalAlignment.Right, StringAlignment.Far, StringAlignment.Near))
+                    Dim r As Rectangle = it.CaptionBounds
+                    e.Graphics.DrawString(it.Label, If(it.LabelFont, Font), b, New RectangleF(r.X + 1, r.Y + 1, r.Width - 2, r.Height), sf)
+                End Using
+            Next
+        End Sub
+
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            MyBase.OnSizeChanged(e)
             LayoutItems()
         End Sub
 

@@ -115,7 +115,7 @@ Namespace Resco.Controls
 
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
-                     ControlStyles.ResizeRedraw, True)
+                     ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
             mGroups = New GroupCollection(Me)
             AddHandler mScroll.ValueChanged, Sub(s, e) Invalidate()
             Controls.Add(mScroll)
@@ -297,10 +297,15 @@ Namespace Resco.Controls
             MyBase.OnPaint(e)
         End Sub
 
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            If CanFocus Then Focus()
+            MyBase.OnMouseDown(e)
+        End Sub
+
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
             MyBase.OnMouseWheel(e)
             If Not mScroll.Visible Then Return
-            Dim v As Integer = mScroll.Value - e.Delta \ 120 * mScroll.SmallChange
+            Dim v As Integer = mScroll.Value - (e.Delta \ 120) * mScroll.SmallChange
             mScroll.Value = Math.Max(0, Math.Min(v, mScroll.Maximum - mScroll.LargeChange + 1))
         End Sub
 

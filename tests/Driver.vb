@@ -30,19 +30,19 @@ Public Module Driver
         wkCurrCup = "WM2010"
         wkTippPlayer = "NOTIPPPLAYER"
         frmMain = Nothing
-        Dim idle As EventHandler = Nothing
-        idle = Sub(s, e)
-                   If frmMain Is Nothing OrElse Not frmMain.Visible Then Return
-                   RemoveHandler Application.Idle, idle
-                   Try
-                       steps()
-                   Catch ex As Exception
-                       If failure Is Nothing Then failure = ex
-                   End Try
-                   If Not frmMain.IsDisposed Then frmMain.Close()
-               End Sub
-        AddHandler Application.Idle, idle
-        Dim watchdog As New Timer With {.Interval = 120000}
+        Dim started As New Timer With {.Interval = 50}
+        AddHandler started.Tick, Sub()
+                                     If frmMain Is Nothing OrElse Not frmMain.Visible OrElse frmMain.pnlSetupOut.Visible OrElse frmMain.menBar.Groups(0).Tag Is Nothing Then Return
+                                     started.Stop()
+                                     Try
+                                         steps()
+                                     Catch ex As Exception
+                                         If failure Is Nothing Then failure = ex
+                                     End Try
+                                     If Not frmMain.IsDisposed Then frmMain.Close()
+                                 End Sub
+        started.Start()
+        Dim watchdog As New Timer With {.Interval = 60000}
         AddHandler watchdog.Tick, Sub()
                                       watchdog.Stop()
                                       failure = New TimeoutException("a window was left open: " & String.Join(", ", OpenForms.Select(Function(f) f.GetType.Name)))
