@@ -12,6 +12,7 @@ Imports System.Runtime.ExceptionServices
 Public Module Driver
     Private failure As Exception
     Public Messages As New List(Of String)
+    Private answered As New List(Of Form)
 
     Public ReadOnly Property AppDir As String
         Get
@@ -32,7 +33,7 @@ Public Module Driver
         frmMain = Nothing
         Dim started As New Timer With {.Interval = 50}
         AddHandler started.Tick, Sub()
-                                     If frmMain Is Nothing OrElse Not frmMain.Visible OrElse frmMain.pnlSetupOut.Visible OrElse frmMain.menBar.Groups(0).Tag Is Nothing Then Return
+                                     If frmMain Is Nothing OrElse Not frmMain.Visible OrElse Loading() Then Return
                                      started.Stop()
                                      Try
                                          steps()
@@ -57,6 +58,13 @@ Public Module Driver
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
+    ''' <summary>
+    ''' True while a form's Load is still running (its DoEvents calls let the polls tick).
+    ''' </summary>
+    Private Function Loading() As Boolean
+        Return New Diagnostics.StackTrace().GetFrames().Any(Function(f) f.GetMethod.Name = "OnLoad")
+    End Function
+
     Public Function OpenForms() As Form()
         Return Application.OpenForms.Cast(Of Form).ToArray
     End Function
@@ -68,7 +76,7 @@ Public Module Driver
         Dim poll As New Timer With {.Interval = 50}
         AddHandler poll.Tick, Sub()
                                   Dim dlg As T = OpenForms.OfType(Of T).LastOrDefault(Function(f) f.Visible)
-                                  If dlg Is Nothing Then Return
+                                  If dlg Is Nothing OrElse Loading() Then Return
                                   poll.Stop()
                                   Try
                                       handle(dlg)
@@ -87,8 +95,9 @@ Public Module Driver
     Public Sub Answer(ByVal answer As String, Optional ByVal thenDo As Action = Nothing)
         Dim poll As New Timer With {.Interval = 50}
         AddHandler poll.Tick, Sub()
-                                  Dim box As Form = OpenForms.LastOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
+                                  Dim box As Form = OpenForms.LastOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible AndAlso Not answered.Contains(f))
                                   If box Is Nothing Then Return
+                                  answered.Add(box)
                                   poll.Stop()
                                   Messages.Add(CStr(box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
                                   If thenDo IsNot Nothing Then thenDo()
