@@ -162,7 +162,7 @@ Partial Public Class frm_Update
 
             count = r.GetUpperBound(0)
             For count = 0 To count
-                CType(detView.Items("cbxFiles"), Resco.Controls.DetailView.ItemComboBox).Add(r.GetValue(count))
+                CType(detView.Items("cbxFiles"), Resco.Controls.DetailView.ItemComboBox).Add(r(count).Name)
             Next
             'Item Enabled
             If CType(detView.Items("cbxFiles"), Resco.Controls.DetailView.ItemComboBox).Items.GetUpperBound(0) = -1 Then

@@ -31,6 +31,7 @@ Public Module Driver
         wkCurrCup = "WM2010"
         wkTippPlayer = "NOTIPPPLAYER"
         frmMain = Nothing
+        frmUpdate = Nothing
         Dim started As New Timer With {.Interval = 50}
         AddHandler started.Tick, Sub()
                                      If frmMain Is Nothing OrElse Not frmMain.Visible OrElse Loading() Then Return
@@ -86,6 +87,25 @@ Public Module Driver
                                   End Try
                               End Sub
         poll.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action once the open dialog has handled what the last step started.
+    ''' </summary>
+    Public Sub Later(ByVal action As Action)
+        Dim wait As New Timer With {.Interval = 200}
+        AddHandler wait.Tick, Sub()
+                                  wait.Stop()
+                                  Try
+                                      action()
+                                  Catch ex As Exception
+                                      If failure Is Nothing Then failure = ex
+                                      For Each f As Form In OpenForms.Skip(1).Reverse
+                                          f.Close()
+                                      Next
+                                  End Try
+                              End Sub
+        wait.Start()
     End Sub
 
     ''' <summary>
