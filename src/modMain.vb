@@ -106,9 +106,11 @@ Public Module modMain
     End Sub
 
     ''' <summary>
-    ''' Cancel is button 0 and OK button 1; the dialog's click handler relies on that order.
+    ''' Cancel is button 0 and OK button 1; the dialog's click handler relies on that order. The bar
+    ''' sits at the bottom, where the device shows it.
     ''' </summary>
     Public Sub MakeToolbar(ByVal tbar As ToolBar, ByVal Type As tbarType)
+        tbar.Dock = DockStyle.Bottom
         tbar.Buttons.Clear()
         tbar.Buttons.Add(clsLang.getMessage("cmd_Cancel"))
         tbar.Buttons.Add("OK")

@@ -51,4 +51,15 @@ Public Class ResetTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ResetWithoutTippPlayerLeavesTippsOutOfTheQuestion()
+        RunProgram(Sub()
+                       Result(1, 1, 0)
+                       Answer("Yes")
+                       MainMenu(5)
+                       Assert.Equal(clsLang.getMessage("msgQ_ResetCup"), Messages.Single)
+                       Assert.Equal(-1, Scalar("SELECT fldTeam1Goals FROM tblGames WHERE fldGameID = 1"))
+                   End Sub, fresh:=True)
+    End Sub
+
 End Class
