@@ -40,7 +40,8 @@ Public Class frm_Main
 
         Dim wkCommand As New SqlServerCe.SqlCeCommand("SELECT fldName FROM tblTippSettings WHERE fldYearID = @CupID", clsDBase.conDatabase)
         wkCommand.Parameters.AddWithValue("@CupID", wkCurrCup)
-        If Not wkCommand.ExecuteScalar Is Nothing Then wkTippPlayer = wkCommand.ExecuteScalar.ToString
+        Dim wkName As Object = wkCommand.ExecuteScalar
+        If Not wkName Is Nothing Then wkTippPlayer = wkName.ToString
 
         LoadCup()
     End Sub

@@ -249,11 +249,6 @@ Namespace Resco.Controls.AdvancedList
             mOwner.Changed()
         End Sub
 
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            mOwner.Changed()
-        End Sub
-
         Protected Overrides Sub ClearItems()
             MyBase.ClearItems()
             mOwner.Changed()
@@ -333,11 +328,6 @@ Namespace Resco.Controls.AdvancedList
         Protected Overrides Sub InsertItem(index As Integer, item As RowTemplate)
             item.Owner = mOwner
             MyBase.InsertItem(index, item)
-            mOwner.RefreshList()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
             mOwner.RefreshList()
         End Sub
 
@@ -439,11 +429,6 @@ Namespace Resco.Controls.AdvancedList
         Protected Overrides Sub InsertItem(index As Integer, item As Row)
             item.Owner = mOwner
             MyBase.InsertItem(index, item)
-            mOwner.RefreshList()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
             mOwner.RefreshList()
         End Sub
 
