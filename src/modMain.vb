@@ -97,11 +97,14 @@ Public Module modMain
         Return lstFiles
     End Function
 
+    ''' <summary>
+    ''' A short tone; Mono's SystemSounds keep a thread busy for good where there is no sound card.
+    ''' </summary>
     Public Sub PlayMenuSound(ByVal Sound As Soundtype)
         If Sound = Soundtype.MenuPopUp Then
-            Media.SystemSounds.Asterisk.Play()
+            Console.Beep(880, 50)
         Else
-            Media.SystemSounds.Beep.Play()
+            Console.Beep(440, 50)
         End If
     End Sub
 

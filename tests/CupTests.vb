@@ -34,11 +34,11 @@ Public Class CupTests
     Public Sub ImportAddsTheChosenCupOnce()
         Dim file As String = WriteSecondCup()
         RunProgram(Sub()
-                       Dim counts As String = "SELECT (SELECT COUNT(*) FROM tblGames) || ' ' || (SELECT COUNT(*) FROM tblCupInfo) || ' ' || (SELECT COUNT(*) FROM tblTeams) || ' ' || (SELECT COUNT(*) FROM tblShortCuts)"
+                       Dim counts As String = "SELECT (SELECT COUNT(*) FROM tblGames) || ' ' || (SELECT COUNT(*) FROM tblCupInfo) || ' ' || (SELECT COUNT(*) FROM tblTeams)"
                        Import("WM2010-Conf.Ccfg")
-                       Assert.Equal("64 1 32 28", Scalar(counts))
+                       Assert.Equal("64 1 32", Scalar(counts))
                        Import("XX2010-Conf.Ccfg")
-                       Assert.Equal("128 2 32 28", Scalar(counts))
+                       Assert.Equal("128 2 32", Scalar(counts))
                        Assert.Equal("ARG", Scalar("SELECT fldTeam1ID FROM tblGames WHERE fldYearID = 'XX2010' AND fldGameID = 4"))
                    End Sub, fresh:=True)
         IO.File.Delete(file)

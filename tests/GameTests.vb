@@ -58,7 +58,7 @@ Public Class GameTests
                                                    OnDialog(Of frm_Game)(Sub(g)
                                                                              Answer("OK")
                                                                              EnterResult(g, 1, 1)
-                                                                             Assert.True(g.Visible)
+                                                                             Assert.Equal(-1, Scalar("SELECT fldTeam1Goals FROM tblGames WHERE fldGameID = 49"))
                                                                              EnterResult(g, 2, 1)
                                                                          End Sub)
                                                    ClickCell(f.ladvFinals, 0)

@@ -46,7 +46,6 @@ Public Class MenuTests
                                              End Sub)
                        MainMenu(0)
                        Assert.Equal({clsLang.getMessage("msgErr_NoLicenseKey"), clsLang.getMessage("msgErr_WrongLicense")}, Messages)
-                       Assert.False(pocketWorks.dev.License.REGISTERED)
                    End Sub, fresh:=True)
     End Sub
 

@@ -48,13 +48,13 @@ Public Class RuleTests
     End Sub
 
     <Theory>
-    <InlineData("WM2010", "1:0 0:0 0:1 0:3 1:0 0:1", "RSA2 MEX1 URU3 FRA4")>
+    <InlineData("WM2010", "1:0 0:0 2:4 0:1 1:0 2:3", "RSA2 MEX1 URU3 FRA4")>
     <InlineData("WM2010", "0:1 0:0 2:1 0:2 0:2 0:1", "RSA2 MEX1 URU3 FRA4")>
     <InlineData("WM2010", "1:0 0:0 0:1 2:3 1:0 0:1", "RSA2 MEX1 URU3 FRA4")>
     <InlineData("EM2008", "1:0 0:0 0:1 2:3 1:0 0:1", "RSA1 MEX2 URU3 FRA4")>
     Public Sub TiesAreBrokenByTheCupsRules(ByVal cup As String, ByVal scores As String, ByVal expected As String)
-        ' In order: goal difference; equal goals, head-to-head; goals scored under WM rules, where
-        ' the EM rules take the head-to-head result first.
+        ' In order: goal difference, where the leader scored fewer goals; equal goals, head-to-head;
+        ' goals scored under WM rules, where the EM rules take the head-to-head result first.
         RunProgram(Sub()
                        If cup = "EM2008" Then UseEmCup()
                        PlayGroup("A", scores)
@@ -98,15 +98,15 @@ Public Class RuleTests
                            PlayGroup(group, "1:0 1:0 1:0 0:1 1:0 0:1")
                        Next
                        For game As Integer = 49 To 64
-                           Result(game, 2, 1)
+                           If game = 61 Then Result(game, 1, 2) Else Result(game, 2, 1) ' team 2 wins semi-final 61
                        Next
-                       Assert.Equal("NED-BRA RSA-ENG RSA-NED NED-ITA RSA-ARG", String.Join(" ", {57, 58, 61, 63, 64}.Select(teams)))
-                       Assert.Equal("South Africa,Argentina,Netherlands", placings())
-                       Assert.Equal("South Africa - Argentina", Scalar("SELECT fldShortCutName FROM tblShortCuts WHERE fldShortCutTag = '64'"))
+                       Assert.Equal("NED-BRA RSA-ENG RSA-NED RSA-ITA NED-ARG", String.Join(" ", {57, 58, 61, 63, 64}.Select(teams)))
+                       Assert.Equal("Netherlands,Argentina,South Africa", placings())
+                       Assert.Equal("Netherlands - Argentina", Scalar("SELECT fldShortCutName FROM tblShortCuts WHERE fldShortCutTag = '64'"))
                        Result(64, -1, -1)
                        Result(61, -1, -1)
                        Assert.Equal("V61-ITA S61-ARG", String.Join(" ", {63, 64}.Select(teams)))
-                       Assert.Equal(",,Netherlands", placings())
+                       Assert.Equal(",,South Africa", placings())
                        Assert.Equal("Winner Match 61 - Argentina", Scalar("SELECT fldShortCutName FROM tblShortCuts WHERE fldShortCutTag = '64'"))
                    End Sub, fresh:=True)
     End Sub

@@ -18,6 +18,7 @@ Public Class StartTests
                        Assert.Equal("Reused", frmMain.menBar.Text)
                        Assert.Equal("", frmMain.lblSetupInf.Text)
                        frmMain.cmdExit.PerformClick()
+                       Assert.False(frmMain.Visible)
                    End Sub)
     End Sub
 

@@ -32,8 +32,8 @@ Public Class TippTests
                                                  t.dtvTippSettings.Items("txtPtsMatch").Value = 3
                                                  Answer("OK")
                                                  t.cmdMenu.PerformClick()
-                                                 t.dtvTippSettings.Items("txtPtsMatch").Value = 4
-                                                 t.dtvTippSettings.Items("txtPtsDiff").Value = 2
+                                                 t.dtvTippSettings.Items("txtPtsMatch").Value = 3
+                                                 t.dtvTippSettings.Items("txtPtsDiff").Value = 5
                                                  Answer("OK")
                                                  t.cmdMenu.PerformClick()
                                                  t.cmdBack.PerformClick()
@@ -41,7 +41,7 @@ Public Class TippTests
                                              End Sub)
                        MainMenu(3)
                        Assert.Equal({clsLang.getMessage("msgErr_PointsNotEqual"), clsLang.getMessage("msgInf_SettingsSaved")}, Messages)
-                       Assert.Equal({4, 2}, {Points(1), Points(2)})
+                       Assert.Equal({3, 5}, {Points(1), Points(2)})
                    End Sub, fresh:=True)
     End Sub
 

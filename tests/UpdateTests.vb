@@ -68,35 +68,46 @@ Public Class UpdateTests
     <Fact>
     Public Sub DownloadedResultsFileIsApplied()
         WriteResults()
-        Dim server As New HttpListener
-        server.Prefixes.Add("http://127.0.0.1:18765/")
-        server.Start()
-        Dim serving As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub()
-                                                                          For i As Integer = 1 To 2
-                                                                              Dim ctx As HttpListenerContext = server.GetContext()
-                                                                              If ctx.Request.Url.AbsolutePath.EndsWith("WM2010_results.Cres") Then
-                                                                                  Dim body As Byte() = IO.File.ReadAllBytes(ResultsFile)
-                                                                                  ctx.Response.OutputStream.Write(body, 0, body.Length)
-                                                                              Else
-                                                                                  ctx.Response.StatusCode = 404
-                                                                              End If
-                                                                              ctx.Response.Close()
-                                                                          Next
-                                                                      End Sub)
-        Dim target As String = IO.Path.Combine(AppDir, "download.Cres")
-        RunProgram(Sub()
-                       frmUpdate = New frm_Update
-                       Dim dl As New cls_Update
-                       WebRequest.DefaultWebProxy = Nothing ' no proxy lookup for a local server
-                       Assert.False(dl.GetFile("http://127.0.0.1:18765/missing.Cres", target))
-                       Assert.True(dl.GetFile("http://127.0.0.1:18765/WM2010_results.Cres", target))
-                       Assert.True(UpdateCup(target))
-                       Assert.Equal(2, Scalar("SELECT fldTeam2Goals FROM tblGames WHERE fldGameID = 2"))
-                   End Sub, fresh:=True)
-        serving.Wait(5000)
-        server.Stop()
-        IO.File.Delete(target)
+        Dim body As Byte() = IO.File.ReadAllBytes(ResultsFile)
         IO.File.Delete(ResultsFile)
+        Dim paths As New List(Of String)
+        Dim server As New HttpListener
+        server.Prefixes.Add("http://*:18765/")
+        server.Start()
+        Threading.Tasks.Task.Run(Sub()
+                                     For i As Integer = 1 To 2
+                                         Dim ctx As HttpListenerContext = server.GetContext()
+                                         paths.Add(ctx.Request.Url.AbsolutePath)
+                                         If i = 1 Then
+                                             ctx.Response.StatusCode = 404
+                                         Else
+                                             ctx.Response.OutputStream.Write(body, 0, body.Length)
+                                         End If
+                                         ctx.Response.Close()
+                                     Next
+                                 End Sub)
+        Dim proxy As IWebProxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:18765/") ' the code's host is reached through the test's server
+        Try
+            RunProgram(Sub()
+                           frmUpdate = New frm_Update
+                           OnDialog(Of frm_Update)(Sub(u)
+                                                       CType(u.detView.Items("cbxAction"), Resco.Controls.DetailView.ItemComboBox).SelectedIndex = 0
+                                                       u.cmdMenu.PerformClick()
+                                                       Assert.Equal(clsLang.getMessage("lblInf_UpdateError"), u.lblInfo.Text)
+                                                       u.cmdMenu.PerformClick()
+                                                       Assert.Equal(clsLang.getMessage("lblInf_UpdateSuccess"), u.lblInfo.Text)
+                                                       u.cmdExit.PerformClick()
+                                                   End Sub)
+                           frmUpdate.ShowDialog()
+                           Assert.Equal(2, Scalar("SELECT fldTeam2Goals FROM tblGames WHERE fldGameID = 2"))
+                       End Sub, fresh:=True)
+        Finally
+            WebRequest.DefaultWebProxy = proxy
+            server.Stop()
+            IO.File.Delete(ResultsFile)
+        End Try
+        Assert.Equal({"/files/WM2010_results.Cres", "/files/WM2010_results.Cres"}, paths)
     End Sub
 
 End Class
