@@ -2,7 +2,6 @@
 ' This file holds the list: AdvancedList is a self-painted, scrollable Windows Forms control whose
 ' data rows are drawn through row templates made of text, image and separator cells, with an
 ' optional header row, row selection and a CellClick event that hit-tests row and cell.
-Imports System.Collections.ObjectModel
 Imports System.Drawing
 Imports System.Drawing.Imaging
 Imports System.Windows.Forms
@@ -235,40 +234,20 @@ Namespace Resco.Controls.AdvancedList
         End Sub
     End Class
 
-    Public Class CellCollection
-        Inherits Collection(Of Cell)
-        Private ReadOnly mOwner As RowTemplate
-
-        Friend Sub New(owner As RowTemplate)
-            mOwner = owner
-        End Sub
-
-        Protected Overrides Sub InsertItem(index As Integer, item As Cell)
-            item.Owner = mOwner
-            MyBase.InsertItem(index, item)
-            mOwner.Changed()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            mOwner.Changed()
-        End Sub
-    End Class
-
     Public Class RowTemplate
         Friend Owner As AdvancedList
-        Private ReadOnly mCells As CellCollection
+        Private ReadOnly mCells As OwnedCollection(Of Cell)
         Private mHeight As Integer = 16
         Private mBack As Color = Color.White
         Private mFore As Color = Color.Black
 
         Public Sub New()
-            mCells = New CellCollection(Me)
+            mCells = New OwnedCollection(Of Cell)(Sub(c) c.Owner = Me, AddressOf Changed)
         End Sub
 
         Public Property Name As String
 
-        Public ReadOnly Property CellTemplates As CellCollection
+        Public ReadOnly Property CellTemplates As OwnedCollection(Of Cell)
             Get
                 Return mCells
             End Get
@@ -314,26 +293,6 @@ Namespace Resco.Controls.AdvancedList
 
         Friend Sub Changed()
             If Owner IsNot Nothing Then Owner.RefreshList()
-        End Sub
-    End Class
-
-    Public Class TemplateCollection
-        Inherits Collection(Of RowTemplate)
-        Private ReadOnly mOwner As AdvancedList
-
-        Friend Sub New(owner As AdvancedList)
-            mOwner = owner
-        End Sub
-
-        Protected Overrides Sub InsertItem(index As Integer, item As RowTemplate)
-            item.Owner = mOwner
-            MyBase.InsertItem(index, item)
-            mOwner.RefreshList()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            mOwner.RefreshList()
         End Sub
     End Class
 
@@ -418,26 +377,6 @@ Namespace Resco.Controls.AdvancedList
         End Sub
     End Class
 
-    Public Class RowCollection
-        Inherits Collection(Of Row)
-        Private ReadOnly mOwner As AdvancedList
-
-        Friend Sub New(owner As AdvancedList)
-            mOwner = owner
-        End Sub
-
-        Protected Overrides Sub InsertItem(index As Integer, item As Row)
-            item.Owner = mOwner
-            MyBase.InsertItem(index, item)
-            mOwner.RefreshList()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            mOwner.RefreshList()
-        End Sub
-    End Class
-
     Public Class CellEventArgs
         Inherits EventArgs
 
@@ -455,8 +394,8 @@ Namespace Resco.Controls.AdvancedList
     Public Class AdvancedList
         Inherits Control
 
-        Private ReadOnly mTemplates As TemplateCollection
-        Private ReadOnly mRows As RowCollection
+        Private ReadOnly mTemplates As OwnedCollection(Of RowTemplate)
+        Private ReadOnly mRows As OwnedCollection(Of Row)
         Private ReadOnly mScroll As New VScrollBar With {.Visible = False, .TabStop = False, .Dock = DockStyle.Right, .Width = 13}
         Private mHeader As HeaderRow
         Private mShowHeader As Boolean
@@ -468,20 +407,20 @@ Namespace Resco.Controls.AdvancedList
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
                      ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
-            mTemplates = New TemplateCollection(Me)
-            mRows = New RowCollection(Me)
+            mTemplates = New OwnedCollection(Of RowTemplate)(Sub(t) t.Owner = Me, AddressOf RefreshList)
+            mRows = New OwnedCollection(Of Row)(Sub(r) r.Owner = Me, AddressOf RefreshList)
             mHeader = New HeaderRow(0, New String() {}) With {.Owner = Me}
             AddHandler mScroll.ValueChanged, Sub(s, e) Invalidate()
             Controls.Add(mScroll)
         End Sub
 
-        Public ReadOnly Property Templates As TemplateCollection
+        Public ReadOnly Property Templates As OwnedCollection(Of RowTemplate)
             Get
                 Return mTemplates
             End Get
         End Property
 
-        Public ReadOnly Property DataRows As RowCollection
+        Public ReadOnly Property DataRows As OwnedCollection(Of Row)
             Get
                 Return mRows
             End Get

@@ -21,32 +21,37 @@ Namespace Resco.Controls
         Public Property AutoTransparent As Boolean
     End Class
 
-    Public Class ShortcutCollection
-        Inherits Collection(Of Shortcut)
-        Private ReadOnly mOwner As Group
+    ' The parts of a control (cells, templates, rows, shortcuts): each added item is joined to its
+    ' owner where attach is given, and any insert or clear tells the owner to redraw.
+    Public Class OwnedCollection(Of T)
+        Inherits Collection(Of T)
+        Private ReadOnly mAttach As Action(Of T)
+        Private ReadOnly mChanged As Action
 
-        Friend Sub New(owner As Group)
-            mOwner = owner
+        Friend Sub New(attach As Action(Of T), changed As Action)
+            mAttach = attach
+            mChanged = changed
         End Sub
 
-        Protected Overrides Sub InsertItem(index As Integer, item As Shortcut)
+        Protected Overrides Sub InsertItem(index As Integer, item As T)
+            If mAttach IsNot Nothing Then mAttach(item)
             MyBase.InsertItem(index, item)
-            mOwner.Changed()
+            mChanged()
         End Sub
 
         Protected Overrides Sub ClearItems()
             MyBase.ClearItems()
-            mOwner.Changed()
+            mChanged()
         End Sub
     End Class
 
     Public Class Group
         Friend Owner As OutlookShortcutBar
-        Private ReadOnly mShortcuts As ShortcutCollection
+        Private ReadOnly mShortcuts As OwnedCollection(Of Shortcut)
         Private mSelected As Integer = -1
 
         Public Sub New()
-            mShortcuts = New ShortcutCollection(Me)
+            mShortcuts = New OwnedCollection(Of Shortcut)(Nothing, AddressOf Changed)
         End Sub
 
         Public Property Name As String
@@ -60,7 +65,7 @@ Namespace Resco.Controls
         Public Property SelShortcutsForeColor As Color = SystemColors.HighlightText
         Public Property ShortcutsFont As Font
 
-        Public ReadOnly Property Shortcuts As ShortcutCollection
+        Public ReadOnly Property Shortcuts As OwnedCollection(Of Shortcut)
             Get
                 Return mShortcuts
             End Get
