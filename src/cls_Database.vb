@@ -36,7 +36,7 @@ Public Class cls_Database
 
     Private Function alterWM2006Table() As Boolean
         ' Returns False on any failure, so the caller cannot tell which error occurred.
-        Dim comm As New SqlCeCommand("ALTER TABLE tblGroups ADD COLUMN fldQuerPoints int DEFAULT 0", conDatabase)
+        Dim comm As New SqlCeCommand("ALTER TABLE tblGroups ADD fldQuerPoints int DEFAULT 0", conDatabase)
         Try
             comm.ExecuteNonQuery()
             Return True
@@ -113,7 +113,7 @@ Public Class cls_Database
     ''' <summary>
     ''' Rows read from ConfFile arrive as new rows, and ImportRow keeps that state, so each
     ''' adapter.Update below inserts them. A ".Ccfg" file loads the tournament; any other file loads
-    ''' registers and shortcuts. Always returns True, even when sections fail.
+    ''' registers and shortcuts. Returns False when the file cannot be read or rows fail to save.
     ''' </summary>
     Public Function FillData(ByVal ConfFile As String) As Boolean
         System.Windows.Forms.Application.DoEvents()
@@ -123,8 +123,13 @@ Public Class cls_Database
         Dim dtbDataset As DataSet
         Dim dataset As New DataSet
         Dim r As DataRow
+        Dim boolSaved As Boolean = True
 
-        dataset.ReadXml(ConfFile)
+        Try
+            dataset.ReadXml(ConfFile)
+        Catch ex As Exception
+            Return False
+        End Try
 
         If ConfFile.EndsWith(".Ccfg") = True Then
 
@@ -158,13 +163,13 @@ Public Class cls_Database
                     adapter.Update(dtbDataset.Tables(0))
 
                 Catch ex As Exception
-
+                    boolSaved = False
                 End Try
 
                 adapter.Dispose()
 
             Catch ex As Exception
-
+                adapter.Dispose()
             End Try
 
             frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " .."
@@ -189,6 +194,7 @@ Public Class cls_Database
                     Catch ex As Exception
 
                     End Try
+                    command.Dispose()
 
                 Next
 
@@ -218,6 +224,7 @@ Public Class cls_Database
                     Catch ex As Exception
 
                     End Try
+                    command.Dispose()
 
                 Next
 
@@ -251,13 +258,13 @@ Public Class cls_Database
                     adapter.Update(dtbDataset.Tables(0))
 
                 Catch ex As Exception
-
+                    boolSaved = False
                 End Try
 
                 adapter.Dispose()
 
             Catch ex As Exception
-
+                adapter.Dispose()
             End Try
 
             frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " ."
@@ -286,13 +293,14 @@ Public Class cls_Database
                     adapter.Update(dtbDataset.Tables(0))
 
                 Catch ex As Exception
-
+                    boolSaved = False
                 End Try
 
                 adapter.Dispose()
 
             Catch ex As Exception
 
+                adapter.Dispose()
                 MessageBox.Show(ex.Message)
 
             End Try
@@ -330,7 +338,7 @@ Public Class cls_Database
                 Next
 
             Catch ex As Exception
-
+                boolSaved = False
             End Try
 
         Else
@@ -358,13 +366,13 @@ Public Class cls_Database
                     adapter.Update(dtbDataset.Tables(0))
 
                 Catch ex As Exception
-
+                    boolSaved = False
                 End Try
 
                 adapter.Dispose()
 
             Catch ex As Exception
-
+                adapter.Dispose()
             End Try
 
             frmMain.lblSetupInf.Text = clsLang.getMessage("lbl_SetupInf") & " ..."
@@ -409,18 +417,18 @@ Public Class cls_Database
                     adapter.Update(dtbDataset.Tables(0))
 
                 Catch ex As Exception
-
+                    boolSaved = False
                 End Try
 
                 adapter.Dispose()
 
             Catch ex As Exception
-
+                adapter.Dispose()
             End Try
 
         End If
 
-        Return True
+        Return boolSaved
 
     End Function
 

@@ -2500,6 +2500,7 @@ NoResult:
                 MessageBox.Show(ex.Message)
             End Try
         End While
+        dr.Close()
 
         ' FirstSpot stays True only when the query returned no row.
         If FirstSpot Then

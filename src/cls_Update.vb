@@ -25,12 +25,11 @@ Public Class cls_Update
             'so i sugest u use a 1 mb buffer and save the data util 
             'the file is completely downloaded 
             ReDim Buffer(100000)
-            ' ReDim with upper bound 100000 gives 100001 bytes, the most one call can save.
+            ' ReDim with upper bound 100000 gives 100001 bytes; a full buffer is doubled below.
             BytesToRead = Buffer.Length
             modMain.frmUpdate.ProgressBarEx1.Value = 30
             ' Each Read fills from TotalByteRead onward and BytesToRead shrinks by the same
-            ' amount, so reads stay inside the buffer. The loop ends when the stream returns 0 or
-            ' the buffer is full.
+            ' amount, so reads stay inside the buffer. The loop ends when the stream returns 0.
             Do While BytesToRead > 0
                 BytesRead = ResponseStream.Read(Buffer, TotalByteRead, BytesToRead)
                 If BytesRead = 0 Then 'we have downloaded the file completely 
@@ -38,6 +37,10 @@ Public Class cls_Update
                 End If
                 TotalByteRead = TotalByteRead + BytesRead
                 BytesToRead = BytesToRead - BytesRead
+                If BytesToRead = 0 Then
+                    ReDim Preserve Buffer(2 * Buffer.Length - 1)
+                    BytesToRead = Buffer.Length - TotalByteRead
+                End If
                 modMain.frmUpdate.ProgressBarEx1.Value = 60
             Loop
             'save the downloaded file 

@@ -179,11 +179,10 @@ Public Class frm_Cups
             Case frm_Cups.ShowType.Import
                 Cursor.Current = Cursors.WaitCursor
                 ' The Data subfolder is tried first and the app folder only if that fails.
-                ' DialogResult is OK whichever attempt ran.
-                If Not clsDBase.FillData(sAppPath & "\Data\" & detView.Items.Item(0).Text) Then
-                    clsDBase.FillData(sAppPath & "\" & detView.Items.Item(0).Text)
+                ' DialogResult is OK only when one of them was imported.
+                If clsDBase.FillData(sAppPath & "\Data\" & detView.Items.Item(0).Text) OrElse clsDBase.FillData(sAppPath & "\" & detView.Items.Item(0).Text) Then
+                    Me.DialogResult = DialogResult.OK
                 End If
-                Me.DialogResult = DialogResult.OK
                 Cursor.Current = Cursors.Default
         End Select
     End Sub

@@ -97,6 +97,7 @@ Partial Public Class frm_Finals
             LoadData()
             frmMain.LoadCup()
         End If
+        dlg.Dispose()
     End Sub
 
 

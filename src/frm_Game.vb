@@ -93,7 +93,7 @@ Public Class frm_Game
         ' For example, "A;B;" for team 7 gives "A(7)", then "B(7)", each on its own line.
         .Items("txtGoalScorer").Text = qryRes("fldTeam1GoalScorer").ToString.Replace(";", "(" & qryRes("fldTeam1ID").ToString & ")" & Chr(13) & Chr(10))
         .Items("txtGoalScorer").Text = .Items("txtGoalScorer").Text & qryRes("fldTeam2GoalScorer").ToString.Replace(";", "(" & qryRes("fldTeam2ID").ToString & ")" & Chr(13) & Chr(10))
-        .Items("txtGoalScorer").Text = .Items("txtGoalScorer").Text.TrimEnd(Chr(13))
+        .Items("txtGoalScorer").Text = .Items("txtGoalScorer").Text.TrimEnd(Chr(13), Chr(10))
         If .Items("txtGoalScorer").Text = "" Then
           .Items("txtGoalScorer").Visible = False
         Else
@@ -131,6 +131,7 @@ Public Class frm_Game
         lblInfoMsg.Text = clsLang.getMessage("msg_GameReadOnly")
       End If
     End While
+    qryRes.Close()
     Cursor.Current = Cursors.Default
   End Sub
 
@@ -145,10 +146,11 @@ Public Class frm_Game
       'Wurde schon ein Toranzahl ausgwählt dann Speichern!
       cmdSave.PerformClick()
     End If
+    ' Tag keeps the value from before editing, in its stored "-1" form, so Cancel can restore it;
+    ' a tap on the side already being edited keeps it.
+    If pnlNumBlock.Visible = False Then lblTeam1Goals.Tag = lblTeam1Goals.Text.Replace("-", "-1")
     pnlNumBlock.Visible = True
     lblTeam1Goals.BackColor = Color.Black
-    ' Tag keeps the value from before editing, in its stored "-1" form, so Cancel can restore it.
-    lblTeam1Goals.Tag = lblTeam1Goals.Text.Replace("-", "-1")
     currTeam = Team.Team1
   End Sub
 
@@ -157,9 +159,9 @@ Public Class frm_Game
       'Wurde schon ein Toranzahl ausgwählt dann Speichern!
       cmdSave.PerformClick()
     End If
+    If pnlNumBlock.Visible = False Then lblTeam2Goals.Tag = lblTeam2Goals.Text.Replace("-", "-1")
     pnlNumBlock.Visible = True
     lblTeam2Goals.BackColor = Color.Black
-    lblTeam2Goals.Tag = lblTeam2Goals.Text.Replace("-", "-1")
     currTeam = Team.Team2
   End Sub
 

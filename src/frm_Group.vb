@@ -182,6 +182,8 @@ Public Class frm_Group
                 limgFlags.Images.Add(GetFlag(wkRead("fldTeamID").ToString))
                 dtTempArr.Add(wkRead("fldTeamID"))
             Loop
+            wkRead.Close()
+            wkRead.Dispose()
 
         Else
 
@@ -374,6 +376,7 @@ Public Class frm_Group
             'refresh Cup to actualize changes
             frmMain.LoadCup()
         End If
+        frmTemp.Dispose()
 
     End Sub
 

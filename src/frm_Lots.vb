@@ -93,6 +93,7 @@ Public Class frm_Lots
         Loop
         dtrSel.Close()
         dtrSel.Dispose()
+        nCmd1.Dispose()
 
     End Sub
     Private Function SaveData() As Boolean
@@ -116,6 +117,7 @@ Public Class frm_Lots
                     nCmd1.Parameters.Add(New SqlCeParameter("@YearID", If(wkCurrCup, "")))
                     nCmd1.Parameters.Add(New SqlCeParameter("@TeamID", If(CType(mRow(8), String), "")))
                     nCmd1.ExecuteNonQuery()
+                    nCmd1.Dispose()
                     selSQL = "UPDATE tblGroups SET fldGroupRank = @GroupRank"
                     selSQL &= " WHERE fldYearID = @YearID"
                     selSQL &= " AND fldTeamID = @TeamID"
@@ -124,6 +126,7 @@ Public Class frm_Lots
                     nCmd1.Parameters.Add(New SqlCeParameter("@YearID", If(wkCurrCup, "")))
                     nCmd1.Parameters.Add(New SqlCeParameter("@TeamID", If(CType(mRow(8), String), "")))
                     nCmd1.ExecuteNonQuery()
+                    nCmd1.Dispose()
                 End If
             Next
         Next

@@ -103,12 +103,13 @@ Public Class frm_Main
             Try
                 s.Update(ds.Tables(0))
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
 
             s.Dispose()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            s.Dispose()
         End Try
 
         '
@@ -136,7 +137,7 @@ Public Class frm_Main
                 dbCommand2.ExecuteNonQuery()
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -555,11 +556,13 @@ Public Class frm_Main
         dbCommand.ExecuteNonQuery()
 
         ' besitzer zurück setzten
-        wkSQL = "UPDATE tblGames SET fldTeam1ID = fldTeam1Type WHERE fldTeam1Type LIKE '_" & Replace(GroupID, "'", "''") & "'"
+        wkSQL = "UPDATE tblGames SET fldTeam1ID = fldTeam1Type WHERE fldTeam1Type LIKE '_" & Replace(GroupID, "'", "''") & "' AND fldYearID = @CupID"
         dbCommand = New SqlServerCe.SqlCeCommand(wkSQL, clsDBase.conDatabase)
+        dbCommand.Parameters.AddWithValue("@CupID", CupID)
         dbCommand.ExecuteNonQuery()
-        wkSQL = "UPDATE tblGames SET fldTeam2ID = fldTeam2Type WHERE fldTeam2Type LIKE '_" & Replace(GroupID, "'", "''") & "'"
+        wkSQL = "UPDATE tblGames SET fldTeam2ID = fldTeam2Type WHERE fldTeam2Type LIKE '_" & Replace(GroupID, "'", "''") & "' AND fldYearID = @CupID"
         dbCommand = New SqlServerCe.SqlCeCommand(wkSQL, clsDBase.conDatabase)
+        dbCommand.Parameters.AddWithValue("@CupID", CupID)
         dbCommand.ExecuteNonQuery()
 
         ' Registers are reset for the whole cup, not just this group.
@@ -608,8 +611,8 @@ Public Class frm_Main
                     wkSQL &= Replace(CupID, "'", "''") & "' AND fldGameID = "
                     wkSQL &= CStr(wkDbReader.Item("fldGameID")) & " AND fldName = '"
                     wkSQL &= wkTippPlayer.Replace("'", "''") & "'"
-                    dbComm2.CommandText = wkSQL
-                    dbComm2.ExecuteNonQuery()
+                    dbCommand = New SqlServerCe.SqlCeCommand(wkSQL, clsDBase.conDatabase)
+                    dbCommand.ExecuteNonQuery()
                 Loop
                 wkDbReader.Close()
                 wkDbReader.Dispose()
@@ -633,8 +636,8 @@ Public Class frm_Main
                     wkSQL &= Replace(CupID, "'", "''") & "' AND fldGameID = "
                     wkSQL &= CStr(wkDbReader.Item("fldGameID")) & " AND fldName = '"
                     wkSQL &= wkTippPlayer.Replace("'", "''") & "'"
-                    dbComm2.CommandText = wkSQL
-                    dbComm2.ExecuteNonQuery()
+                    dbCommand = New SqlServerCe.SqlCeCommand(wkSQL, clsDBase.conDatabase)
+                    dbCommand.ExecuteNonQuery()
                 Loop
                 wkDbReader.Close()
                 wkDbReader.Dispose()

@@ -148,6 +148,7 @@ Public Class frm_Overview
         cmd.CommandText = QRY
 
         iPlayedSecondRound = cmd.ExecuteScalar()
+        cmd.Dispose()
 
         ' Maximums are set before values so that no value is checked against the designer default
         ' maximum of 10.

@@ -82,13 +82,14 @@ Public Class frm_Tipp
 
     Private Sub LoadSettings()
 
-        Dim sqlSTR As String = "SELECT * FROM tblTippSettings"
+        Dim sqlSTR As String = "SELECT * FROM tblTippSettings WHERE fldYearID = @CupID"
         Dim sqlCmd As New SqlCeCommand(sqlSTR, clsDBase.conDatabase)
+        sqlCmd.Parameters.AddWithValue("@CupID", wkCurrCup)
         Dim sqlRd As SqlCeDataReader = sqlCmd.ExecuteReader()
 
         While (sqlRd.Read())
-            ' All rows of tblTippSettings are read without a cup filter, and the last row wins. On
-            ' an empty table nothing is assigned, and the three fields keep their prior values.
+            ' Only the current cup's row is read. Without one nothing is assigned, and the three
+            ' fields keep their prior values.
             wkTippPlayer = sqlRd("fldName").ToString()
             PtsMatch = CType(sqlRd("fldPtsMatch"), Integer)
             PtsDiff = CType(sqlRd("fldPtsDiff"), Integer)
@@ -236,7 +237,7 @@ Public Class frm_Tipp
         wkRowTemplate = ladvFinals.Templates(0).Clone()
         wkRowTemplate.BackColor = Color.Green
         wkRowTemplate.ForeColor = Color.Snow
-        ladvFinals.Templates.Add(wkRowTemplate)
+        If ladvFinals.Templates.Count = 3 Then ladvFinals.Templates.Add(wkRowTemplate)
 
         ladvFinals.DataRows.Clear()
 
@@ -409,6 +410,12 @@ Public Class frm_Tipp
             sqlstr &= wkCurrCup & "' AND fldName = '"
             sqlstr &= wkTippPlayer.Replace("'", "''") & "'"
             sqlcmd = New SqlCeCommand(sqlstr, clsDBase.conDatabase)
+            sqlcmd.ExecuteNonQuery()
+            ' The player's tipps take the new name too.
+            sqlcmd = New SqlCeCommand("UPDATE tblTipp SET fldName = @NewName WHERE fldYearID = @CupID AND fldName = @OldName", clsDBase.conDatabase)
+            sqlcmd.Parameters.AddWithValue("@NewName", dtvTippSettings.Items("txtName").Text)
+            sqlcmd.Parameters.AddWithValue("@CupID", wkCurrCup)
+            sqlcmd.Parameters.AddWithValue("@OldName", wkTippPlayer)
             sqlcmd.ExecuteNonQuery()
             wkTippPlayer = dtvTippSettings.Items("txtName").Text
         End If

@@ -21,23 +21,31 @@ Public Class CupTests
         Return file
     End Function
 
-    Private Shared Sub Import(ByVal fileName As String)
+    ''' <summary>
+    ''' Imports the file on the import screen; a screen left open after the import is closed with
+    ''' Back. Returns whether the import closed it with OK.
+    ''' </summary>
+    Private Shared Function Import(ByVal fileName As String) As Boolean
+        Dim imported As Boolean
         OnDialog(Of frm_Cups)(Sub(c)
                                   Dim files As ItemComboBox = CType(c.detView.Items(0), ItemComboBox)
                                   files.SelectedIndex = Array.IndexOf(files.Items, fileName)
                                   c.cmdLoad.PerformClick()
+                                  imported = c.DialogResult = DialogResult.OK
+                                  If Not imported Then c.cmdBack.PerformClick()
                               End Sub)
         MainMenu(7)
-    End Sub
+        Return imported
+    End Function
 
     <Fact>
     Public Sub ImportAddsTheChosenCupOnce()
         Dim file As String = WriteSecondCup()
         RunProgram(Sub()
                        Dim counts As String = "SELECT (SELECT COUNT(*) FROM tblGames) || ' ' || (SELECT COUNT(*) FROM tblCupInfo) || ' ' || (SELECT COUNT(*) FROM tblTeams)"
-                       Import("WM2010-Conf.Ccfg")
+                       Assert.False(Import("WM2010-Conf.Ccfg"))
                        Assert.Equal("64 1 32", Scalar(counts))
-                       Import("XX2010-Conf.Ccfg")
+                       Assert.True(Import("XX2010-Conf.Ccfg"))
                        Assert.Equal("128 2 32", Scalar(counts))
                        Assert.Equal("ARG", Scalar("SELECT fldTeam1ID FROM tblGames WHERE fldYearID = 'XX2010' AND fldGameID = 4"))
                    End Sub, fresh:=True)

@@ -45,4 +45,26 @@ Public Class TippTests
                    End Sub, fresh:=True)
     End Sub
 
+    <Fact>
+    Public Sub PlayerOfTheCurrentCupKeepsItsTippsUnderTheOwnerName()
+        RunProgram(Sub()
+                       Scalar("INSERT INTO tblTippSettings VALUES ('WM2010', 'Fan', 5, 3)")
+                       Scalar("INSERT INTO tblTippSettings VALUES ('XX2010', 'Other', 2, 1)")
+                       Scalar("INSERT INTO tblTipp VALUES ('WM2010', 'Fan', 1, 1, 0, 5)")
+                   End Sub, fresh:=True)
+        RunProgram(Sub()
+                       OnDialog(Of frm_Tipp)(Sub(t)
+                                                 Assert.Equal("5", t.dtvTippSettings.Items("txtPtsMatch").Text)
+                                                 t.cmdMenu.PerformClick()
+                                                 ClickCell(t.advL_MenuSys, 0)
+                                                 Assert.Equal("5", t.dtvScore.Items("txtPtsTotal").Text)
+                                                 t.cmdBack.PerformClick()
+                                                 t.cmdBack.PerformClick()
+                                             End Sub)
+                       MainMenu(3)
+                       Assert.Equal(pocketWorks.dev.License.OWNER_NAME, Scalar("SELECT fldName FROM tblTipp"))
+                       Assert.Equal("Other", Scalar("SELECT fldName FROM tblTippSettings WHERE fldYearID = 'XX2010'"))
+                   End Sub)
+    End Sub
+
 End Class

@@ -68,7 +68,8 @@ Public Class UpdateTests
     <Fact>
     Public Sub DownloadedResultsFileIsApplied()
         WriteResults()
-        Dim body As Byte() = IO.File.ReadAllBytes(ResultsFile)
+        ' Indented well past the 100 KB of the download buffer.
+        Dim body As Byte() = Text.Encoding.UTF8.GetBytes(IO.File.ReadAllText(ResultsFile).Replace("<tblGames>", vbLf & New String(" "c, 60000) & "<tblGames>"))
         IO.File.Delete(ResultsFile)
         Dim paths As New List(Of String)
         Dim server As New HttpListener
