@@ -26,7 +26,7 @@ Public Class frm_Cups
         [Type] = ShowType
     End Sub
 
-    Private Sub frm_Game_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Cups_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Application.DoEvents()
 
         LoadScreen()
@@ -97,7 +97,7 @@ Public Class frm_Cups
                     MyRow.Item(12) = 5
                     MyRow.Item(13) = drSelect.Item("fldCupThird").ToString
                     ' Item 14 goes into the zero-size cell txtCupID, so the ID is never shown, but
-                    ' cmdMenu_Click reads it back from here.
+                    ' cmdLoad_Click reads it back from here.
                     MyRow.Item(14) = drSelect.Item("fldCupID")
                     ladvCups.DataRows.Add(MyRow)
                 Loop
@@ -158,7 +158,7 @@ Public Class frm_Cups
         Me.DialogResult = DialogResult.Cancel
     End Sub
 
-    Private Sub cmdMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLoad.Click
+    Private Sub cmdLoad_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLoad.Click
         Dim sSelect As String
         Dim cmdSelect As SqlCeCommand
 

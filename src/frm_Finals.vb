@@ -13,7 +13,7 @@ Partial Public Class frm_Finals
 
     End Sub
 
-    Private Sub frm_Group_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Finals_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ladvFinals.Visible = False
         ' Lable Language
         If finType = "8F" Then
@@ -80,12 +80,12 @@ Partial Public Class frm_Finals
         ladvFinals.Visible = True
     End Sub
 
-    Private Sub ButtonEx1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBack.Click
+    Private Sub cmdBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBack.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
 
-    Private Sub AdvancedList2_CellClick(ByVal sender As System.Object, ByVal e As Resco.Controls.AdvancedList.CellEventArgs) Handles ladvFinals.CellClick
+    Private Sub ladvFinals_CellClick(ByVal sender As System.Object, ByVal e As Resco.Controls.AdvancedList.CellEventArgs) Handles ladvFinals.CellClick
         e.DataRow.Selected = True
         Cursor.Current = Cursors.WaitCursor
         ' Index 8 is the zero-size fldGameID cell, the ninth in the row template; reordering the

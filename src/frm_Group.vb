@@ -345,7 +345,7 @@ Public Class frm_Group
 
     End Sub
 
-    Private Sub ButtonEx1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBack.Click
+    Private Sub cmdBack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBack.Click
         ' Setting DialogResult closes this form when it was opened with ShowDialog.
         Me.DialogResult = DialogResult.OK
     End Sub

@@ -12,7 +12,7 @@ Public Class frm_Lots
         InitializeComponent()
         ShowType = Type
     End Sub
-    Private Sub frm_Game_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Lots_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Application.DoEvents()
         LoadScreen()

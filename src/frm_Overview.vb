@@ -16,7 +16,7 @@ Public Class frm_Overview
 
 #Region "User defined Form Events"
 
-    Private Sub frm_Game_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frm_Overview_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' Lets the form process pending messages before the queries run.
         System.Windows.Forms.Application.DoEvents()
         LoadScreen()

@@ -45,7 +45,7 @@ Public Class frm_Tipp
     End Sub
 
 #Region "Form Event Section"
-    Private Sub frm_Group_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Tipp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ladvFinals.Visible = False
         lblHeader.ForeColor = Color.Snow
@@ -454,7 +454,7 @@ Public Class frm_Tipp
 #End Region
 
 #Region "Control Event Section"
-    Private Sub ButtonEx1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBack.Click
+    Private Sub cmdBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBack.Click
         If pnlSettings.Visible Then
             pnlSettings.Visible = False
             ladvFinals.Visible = False
@@ -463,7 +463,7 @@ Public Class frm_Tipp
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
-    Private Sub AdvancedList2_CellClick(ByVal sender As System.Object, ByVal e As Resco.Controls.AdvancedList.CellEventArgs) Handles ladvFinals.CellClick
+    Private Sub ladvFinals_CellClick(ByVal sender As System.Object, ByVal e As Resco.Controls.AdvancedList.CellEventArgs) Handles ladvFinals.CellClick
         ' Rows with current template 1 are the group or round headers built with Row(1, 1, 1) and
         ' carry no score cells.
         If Not e.DataRow.CurrentTemplateIndex = 1 Then

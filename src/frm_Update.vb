@@ -2,7 +2,7 @@ Imports mySoccer2010.modMain
 
 Partial Public Class frm_Update
     Private Backup As Boolean = False
-    Private Sub frm_Info_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Update_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cmdExit.Image = frmMain.limg16.Images(1)
         cmdExit.ImageAlign = OpenNETCF.Drawing.ContentAlignment.MiddleRight
 
