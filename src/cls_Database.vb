@@ -458,8 +458,8 @@ Public Class cls_Database
 
             With clsLang
 
-                fGroup = TeamID.ToString.Substring(0, 1)
-                grp = TeamID.ToString.Substring(1, TeamID.ToString.Length - 1)
+                fGroup = TeamID.Substring(0, 1)
+                grp = TeamID.Substring(1, TeamID.Length - 1)
 
                 If fGroup = "S" Then    'ALLE SIEGER :-)
 

@@ -481,7 +481,7 @@ NoResult:
             If tmpRank > 1 Then
                 'Rank 1 mehr als 1 Mannschaft
                 'Mini Tabelle erstellen
-                While CInt(tmpRank.ToString) > 1
+                While tmpRank > 1
                     ' Ranks are handed out from the tied place downwards, so teams tied for 1 are
                     ' spread over 1, 2 and so on. A team pushed to place 2 or 3 here joins any tie
                     ' handled by the later place-2 and place-3 blocks. That is why the places must
@@ -524,10 +524,10 @@ NoResult:
                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 1 AND fldYearID = '"
                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                    ' The counts are compared as text. An unchanged count means every team in the
-                    ' view is still at place 1. Re-ranking the whole view by the next criterion
-                    ' alone is therefore consistent with the result of this one.
-                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                    ' An unchanged count means every team in the view is still at place 1.
+                    ' Re-ranking the whole view by the next criterion alone is therefore
+                    ' consistent with the result of this one.
+                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                         Rank = 1
                         ' Second criterion: whole-group goals scored, taken from the same
                         ' GetGrpTableDiff rows that are still in DView.
@@ -556,7 +556,7 @@ NoResult:
                         ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 1 AND fldYearID = '"
                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                        If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                        If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                             'Tabelle neu erstellen nach Begegnung
                             DirResultTable = Me.GetDirectTable(1, sGameType)
                             ' From here on only the games among the still-tied teams count.
@@ -592,7 +592,7 @@ NoResult:
                             ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 1 AND fldYearID = '"
                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                            If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                            If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                 Rank = 1
                                 ' Same view, now ordered by the mutual goal difference.
                                 DView.Sort = "fldDirDiff DESC"
@@ -620,7 +620,7 @@ NoResult:
                                 ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 1 AND fldYearID = '"
                                 ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                 cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                     Rank = 1
                                     ' Last computed criterion: goals scored in the mutual games.
                                     DView.Sort = "fldGShot DESC"
@@ -650,7 +650,7 @@ NoResult:
                                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                                     ' A draw is used only once every group game has a result.
                                     ' While games are still open, the tie stays as it is.
-                                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString And AllMatchesDone = True Then
+                                    If CInt(cmdRead.ExecuteScalar) = tmpRank And AllMatchesDone = True Then
                                         'Hier kann erst gelost werden
                                         ssql = "SELECT * FROM tblGroups WHERE fldGroupRank = 1 AND fldYearID = '"
                                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
@@ -727,16 +727,16 @@ NoResult:
                                 Else
                                     ' The count changed, so tmpRank takes it and the loop starts
                                     ' again with the smaller tie.
-                                    tmpRank = cmdRead.ExecuteScalar.ToString
+                                    tmpRank = cmdRead.ExecuteScalar
                                 End If
                             Else
-                                tmpRank = cmdRead.ExecuteScalar.ToString
+                                tmpRank = cmdRead.ExecuteScalar
                             End If
                         Else
-                            tmpRank = cmdRead.ExecuteScalar.ToString
+                            tmpRank = cmdRead.ExecuteScalar
                         End If
                     Else
-                        tmpRank = cmdRead.ExecuteScalar.ToString
+                        tmpRank = cmdRead.ExecuteScalar
                     End If
                 End While
             End If
@@ -751,7 +751,7 @@ NoResult:
             If tmpRank > 1 Then
                 'Rank 2 mehr als 1 Mannschaft
                 'Mini Tabelle erstellen
-                While CInt(tmpRank.ToString) > 1
+                While tmpRank > 1
                     DirResultTable = Me.GetGrpTableDiff(2, sGameType)
                     Rank = 2
                     DView = New DataView
@@ -784,7 +784,7 @@ NoResult:
                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                         Rank = 2
                         DView.Sort = "fldGShot DESC"
                         DrowsAfter = DView.Count - 1
@@ -811,7 +811,7 @@ NoResult:
                         ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                        If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                        If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                             'Tabelle neu erstellen nach Begegnung
                             DirResultTable = Me.GetDirectTable(2, sGameType)
                             Rank = 2
@@ -842,7 +842,7 @@ NoResult:
                             ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                            If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                            If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                 Rank = 2
                                 DView.Sort = "fldDirDiff DESC"
                                 DrowsAfter = DView.Count - 1
@@ -869,7 +869,7 @@ NoResult:
                                 ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                                 ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                 cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                     Rank = 2
                                     DView.Sort = "fldGShot DESC"
                                     DrowsAfter = DView.Count - 1
@@ -896,7 +896,7 @@ NoResult:
                                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString And AllMatchesDone = True Then
+                                    If CInt(cmdRead.ExecuteScalar) = tmpRank And AllMatchesDone = True Then
                                         'Hier kann erst gelost werden
                                         ssql = "SELECT * FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
@@ -950,16 +950,16 @@ NoResult:
                                         Exit While
                                     End If
                                 Else
-                                    tmpRank = cmdRead.ExecuteScalar.ToString
+                                    tmpRank = cmdRead.ExecuteScalar
                                 End If
                             Else
-                                tmpRank = cmdRead.ExecuteScalar.ToString
+                                tmpRank = cmdRead.ExecuteScalar
                             End If
                         Else
-                            tmpRank = cmdRead.ExecuteScalar.ToString
+                            tmpRank = cmdRead.ExecuteScalar
                         End If
                     Else
-                        tmpRank = cmdRead.ExecuteScalar.ToString
+                        tmpRank = cmdRead.ExecuteScalar
                     End If
                 End While
             End If
@@ -972,7 +972,7 @@ NoResult:
             If tmpRank > 1 Then
                 'Rank 3 mehr als 1 Mannschaft
                 'Mini Tabelle erstellen
-                While CInt(tmpRank.ToString) > 1
+                While tmpRank > 1
                     DirResultTable = Me.GetGrpTableDiff(3, sGameType)
                     Rank = 3
                     DView = New DataView
@@ -1004,7 +1004,7 @@ NoResult:
                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                         Rank = 3
                         DView.Sort = "fldGShot DESC"
                         DrowsAfter = DView.Count - 1
@@ -1031,7 +1031,7 @@ NoResult:
                         ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                        If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                        If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                             'Tabelle neu erstellen nach Begegnung
                             DirResultTable = Me.GetDirectTable(3, sGameType)
                             Rank = 3
@@ -1062,7 +1062,7 @@ NoResult:
                             ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                            If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                            If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                 Rank = 3
                                 DView.Sort = "fldDirDiff DESC"
                                 DrowsAfter = DView.Count - 1
@@ -1089,7 +1089,7 @@ NoResult:
                                 ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                                 ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                 cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                     Rank = 3
                                     DView.Sort = "fldGShot DESC"
                                     DrowsAfter = DView.Count - 1
@@ -1116,7 +1116,7 @@ NoResult:
                                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString And AllMatchesDone = True Then
+                                    If CInt(cmdRead.ExecuteScalar) = tmpRank And AllMatchesDone = True Then
                                         'Hier kann erst gelost werden
                                         ssql = "SELECT * FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
@@ -1173,16 +1173,16 @@ NoResult:
                                         Return True
                                     End If
                                 Else
-                                    tmpRank = cmdRead.ExecuteScalar.ToString
+                                    tmpRank = cmdRead.ExecuteScalar
                                 End If
                             Else
-                                tmpRank = cmdRead.ExecuteScalar.ToString
+                                tmpRank = cmdRead.ExecuteScalar
                             End If
                         Else
-                            tmpRank = cmdRead.ExecuteScalar.ToString
+                            tmpRank = cmdRead.ExecuteScalar
                         End If
                     Else
-                        tmpRank = cmdRead.ExecuteScalar.ToString
+                        tmpRank = cmdRead.ExecuteScalar
                     End If
                 End While
             End If
@@ -1451,7 +1451,7 @@ NoResult:
             If tmpRank > 1 Then
                 'Rank 1 mehr als 1 Mannschaft
                 'Mini Tabelle erstellen
-                While CInt(tmpRank.ToString) > 1
+                While tmpRank > 1
                     DirResultTable = Me.GetGrpTableDiff(1, sGameType)
                     Rank = 1
                     DView = New DataView
@@ -1484,7 +1484,7 @@ NoResult:
                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                     ' Whole-group goal difference did not separate anyone. This chain goes
                     ' straight to the head-to-head table, before whole-group goals.
-                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                         'Tabelle neu erstellen nach Begegnung
                         DirResultTable = Me.GetDirectTable(1, sGameType)
                         Rank = 1
@@ -1517,7 +1517,7 @@ NoResult:
                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                         ' Mutual points did not separate anyone; mutual goal difference is next,
                         ' on the same head-to-head view.
-                        If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                        If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                             Rank = 1
                             DView.Sort = "fldDirDiff DESC"
                             DrowsAfter = DView.Count - 1
@@ -1545,7 +1545,7 @@ NoResult:
                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                             ' Mutual goals scored are the last head-to-head criterion.
-                            If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                            If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                 Rank = 1
                                 DView.Sort = "fldGShot DESC"
                                 DrowsAfter = DView.Count - 1
@@ -1574,7 +1574,7 @@ NoResult:
                                 cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                                 ' All mutual criteria are used up, so the chain goes back to
                                 ' whole-group goals scored.
-                                If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                     'Teams nach Toren in der Gruppe
                                     DView = New DataView
                                     ' A new view and table are needed because DView still holds
@@ -1608,7 +1608,7 @@ NoResult:
                                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 1 AND fldYearID = '"
                                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                         DView = New DataView
                                         DirResultTable = Me.GetGrpTableDiff(1, sGameType)
                                         DView.Table = DirResultTable
@@ -1645,9 +1645,9 @@ NoResult:
                                         ' unfinished group, goes to the Else below. That deletes
                                         ' the group's draw rows and leaves the tie in place,
                                         ' instead of starting the chain again.
-                                        If cmdRead.ExecuteScalar.ToString = CStr(1) Then
-                                            tmpRank = cmdRead.ExecuteScalar.ToString
-                                        ElseIf CInt(cmdRead.ExecuteScalar) > 1 And cmdRead.ExecuteScalar.ToString = tmpRank.ToString And AllMatchesDone = True Then
+                                        If CInt(cmdRead.ExecuteScalar) = 1 Then
+                                            tmpRank = cmdRead.ExecuteScalar
+                                        ElseIf CInt(cmdRead.ExecuteScalar) > 1 And CInt(cmdRead.ExecuteScalar) = tmpRank And AllMatchesDone = True Then
                                             'Hier kann erst gelost werden, original rein
                                             ssql = "SELECT * FROM tblGroups WHERE fldGroupRank = 1 AND fldYearID = '"
                                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
@@ -1703,19 +1703,19 @@ NoResult:
                                             Exit While
                                         End If
                                     Else
-                                        tmpRank = cmdRead.ExecuteScalar.ToString
+                                        tmpRank = cmdRead.ExecuteScalar
                                     End If
                                 Else
-                                    tmpRank = cmdRead.ExecuteScalar.ToString
+                                    tmpRank = cmdRead.ExecuteScalar
                                 End If
                             Else
-                                tmpRank = cmdRead.ExecuteScalar.ToString
+                                tmpRank = cmdRead.ExecuteScalar
                             End If
                         Else
-                            tmpRank = cmdRead.ExecuteScalar.ToString
+                            tmpRank = cmdRead.ExecuteScalar
                         End If
                     Else
-                        tmpRank = cmdRead.ExecuteScalar.ToString
+                        tmpRank = cmdRead.ExecuteScalar
                     End If
                 End While
             End If
@@ -1728,7 +1728,7 @@ NoResult:
             If tmpRank > 1 Then
                 'Rank 2 mehr als 1 Mannschaft
                 'Mini Tabelle erstellen
-                While CInt(tmpRank.ToString) > 1
+                While tmpRank > 1
                     DirResultTable = Me.GetGrpTableDiff(2, sGameType)
                     Rank = 2
                     DView = New DataView
@@ -1760,7 +1760,7 @@ NoResult:
                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                     ' At place 2 the mutual steps run in this order: mutual goal difference, then
                     ' mutual points, then mutual goals.
-                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                         'Tabelle neu erstellen nach Begegnung
                         DirResultTable = Me.GetDirectTable(2, sGameType)
                         DView.Table = DirResultTable
@@ -1790,7 +1790,7 @@ NoResult:
                         ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                        If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                        If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                             'Tabelle neu erstellen nach Begegnung
                             DirResultTable = Me.GetDirectTable(2, sGameType)
                             ' The head-to-head table is rebuilt for the teams still at place 2,
@@ -1823,7 +1823,7 @@ NoResult:
                             ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                            If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                            If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                 'Tabelle neu erstellen nach Begegnung
                                 DirResultTable = Me.GetDirectTable(2, sGameType)
                                 ' The head-to-head table is rebuilt again; this step orders by
@@ -1856,7 +1856,7 @@ NoResult:
                                 ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                                 ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                 cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                     'Teams nach Toren in der Gruppe
                                     DView = New DataView
                                     ' Back to the whole-group table for overall goals scored.
@@ -1888,7 +1888,7 @@ NoResult:
                                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                         DView = New DataView
                                         DirResultTable = Me.GetGrpTableDiff(2, sGameType)
                                         DView.Table = DirResultTable
@@ -1918,9 +1918,9 @@ NoResult:
                                         ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                        If cmdRead.ExecuteScalar.ToString = CStr(1) Then
-                                            tmpRank = cmdRead.ExecuteScalar.ToString
-                                        ElseIf CInt(cmdRead.ExecuteScalar) > 1 And cmdRead.ExecuteScalar.ToString = tmpRank.ToString And AllMatchesDone = True Then
+                                        If CInt(cmdRead.ExecuteScalar) = 1 Then
+                                            tmpRank = cmdRead.ExecuteScalar
+                                        ElseIf CInt(cmdRead.ExecuteScalar) > 1 And CInt(cmdRead.ExecuteScalar) = tmpRank And AllMatchesDone = True Then
                                             'Hier kann erst gelost werden, original rein
                                             ssql = "SELECT * FROM tblGroups WHERE fldGroupRank = 2 AND fldYearID = '"
                                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
@@ -1974,19 +1974,19 @@ NoResult:
                                             Exit While
                                         End If
                                     Else
-                                        tmpRank = cmdRead.ExecuteScalar.ToString
+                                        tmpRank = cmdRead.ExecuteScalar
                                     End If
                                 Else
-                                    tmpRank = cmdRead.ExecuteScalar.ToString
+                                    tmpRank = cmdRead.ExecuteScalar
                                 End If
                             Else
-                                tmpRank = cmdRead.ExecuteScalar.ToString
+                                tmpRank = cmdRead.ExecuteScalar
                             End If
                         Else
-                            tmpRank = cmdRead.ExecuteScalar.ToString
+                            tmpRank = cmdRead.ExecuteScalar
                         End If
                     Else
-                        tmpRank = cmdRead.ExecuteScalar.ToString
+                        tmpRank = cmdRead.ExecuteScalar
                     End If
                 End While
             End If
@@ -1999,7 +1999,7 @@ NoResult:
             If tmpRank > 1 Then
                 'Rank 3 mehr als 1 Mannschaft
                 'Mini Tabelle erstellen
-                While CInt(tmpRank.ToString) > 1
+                While tmpRank > 1
                     DirResultTable = Me.GetGrpTableDiff(3, sGameType)
                     Rank = 3
                     DView = New DataView
@@ -2030,7 +2030,7 @@ NoResult:
                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                     ' At place 3 the chain matches place 1: mutual points come next.
-                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                         'Tabelle neu erstellen nach Begegnung
                         DirResultTable = Me.GetDirectTable(3, sGameType)
                         Rank = 3
@@ -2062,7 +2062,7 @@ NoResult:
                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                         ' Mutual goal difference, on the same head-to-head view.
-                        If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                        If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                             Rank = 3
                             DView.Sort = "fldDirDiff DESC"
                             DrowsAfter = DView.Count - 1
@@ -2090,7 +2090,7 @@ NoResult:
                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
                             ' Mutual goals scored.
-                            If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                            If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                 Rank = 3
                                 DView.Sort = "fldGShot DESC"
                                 DrowsAfter = DView.Count - 1
@@ -2117,7 +2117,7 @@ NoResult:
                                 ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                                 ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                 cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                     'Teams nach Toren in der Gruppe
                                     DView = New DataView
                                     ' The whole-group table is reloaded for overall goals scored.
@@ -2149,7 +2149,7 @@ NoResult:
                                     ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                                     ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                     cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                    If cmdRead.ExecuteScalar.ToString = tmpRank.ToString Then
+                                    If CInt(cmdRead.ExecuteScalar) = tmpRank Then
                                         DView = New DataView
                                         DirResultTable = Me.GetGrpTableDiff(3, sGameType)
                                         DView.Table = DirResultTable
@@ -2180,9 +2180,9 @@ NoResult:
                                         ssql = "SELECT COUNT(*) FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                                         ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
                                         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
-                                        If cmdRead.ExecuteScalar.ToString = CStr(1) Then
-                                            tmpRank = cmdRead.ExecuteScalar.ToString
-                                        ElseIf CInt(cmdRead.ExecuteScalar) > 1 And cmdRead.ExecuteScalar.ToString = tmpRank.ToString And AllMatchesDone = True Then
+                                        If CInt(cmdRead.ExecuteScalar) = 1 Then
+                                            tmpRank = cmdRead.ExecuteScalar
+                                        ElseIf CInt(cmdRead.ExecuteScalar) > 1 And CInt(cmdRead.ExecuteScalar) = tmpRank And AllMatchesDone = True Then
                                             'Hier kann erst gelost werden, original rein
                                             ssql = "SELECT * FROM tblGroups WHERE fldGroupRank = 3 AND fldYearID = '"
                                             ssql = ssql & wkCurrCup & "' AND fldGroupID = '" & sGameType.Substring(0, 1) & "'"
@@ -2238,19 +2238,19 @@ NoResult:
                                             Return True
                                         End If
                                     Else
-                                        tmpRank = cmdRead.ExecuteScalar.ToString
+                                        tmpRank = cmdRead.ExecuteScalar
                                     End If
                                 Else
-                                    tmpRank = cmdRead.ExecuteScalar.ToString
+                                    tmpRank = cmdRead.ExecuteScalar
                                 End If
                             Else
-                                tmpRank = cmdRead.ExecuteScalar.ToString
+                                tmpRank = cmdRead.ExecuteScalar
                             End If
                         Else
-                            tmpRank = cmdRead.ExecuteScalar.ToString
+                            tmpRank = cmdRead.ExecuteScalar
                         End If
                     Else
-                        tmpRank = cmdRead.ExecuteScalar.ToString
+                        tmpRank = cmdRead.ExecuteScalar
                     End If
                 End While
             End If
@@ -2762,7 +2762,7 @@ NoResult:
                     ssql = "UPDATE tblCupInfo SET fldCupThird = '"
                     ' Apostrophes in the name are doubled because the name sits inside a quoted
                     ' SQL literal.
-                    ssql &= GetTeamName(WinnerID, False).ToString.Replace("'", "''")
+                    ssql &= GetTeamName(WinnerID, False).Replace("'", "''")
                     ssql = ssql & "' WHERE fldCupID = '" & CStr(dr("fldCupID"))
                     ssql = ssql & "' AND fldLangID = '" & CStr(dr("fldLangID")) & "'"
 
@@ -2790,9 +2790,9 @@ NoResult:
                         clsLang = New cls_LanguageText("mySoccer")
                     End If
                     ssql = "UPDATE tblCupInfo SET fldCupWinner = '"
-                    ssql &= GetTeamName(WinnerID, False).ToString.Replace("'", "''")
+                    ssql &= GetTeamName(WinnerID, False).Replace("'", "''")
                     ssql &= "', fldCupSecond = '"
-                    ssql &= GetTeamName(LooserID, False).ToString.Replace("'", "''")
+                    ssql &= GetTeamName(LooserID, False).Replace("'", "''")
                     ssql = ssql & "' WHERE fldCupID = '" & CStr(dr("fldCupID"))
                     ssql = ssql & "' AND fldLangID = '" & CStr(dr("fldLangID")) & "'"
 

@@ -68,7 +68,7 @@ Public Class frm_Cups
 
                 sSelect = "SELECT * FROM tblCupInfo WHERE fldLangID = @LangID"
                 cmdSelect = New SqlCeCommand(sSelect, clsDBase.conDatabase)
-                cmdSelect.Parameters.Add(New SqlCeParameter("@LangID", CStr(LanguageID)))
+                cmdSelect.Parameters.Add(New SqlCeParameter("@LangID", LanguageID))
                 drSelect = cmdSelect.ExecuteReader
 
                 ladvCups.DataRows.Clear()

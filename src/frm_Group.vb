@@ -366,7 +366,7 @@ Public Class frm_Group
 
         Dim frmTemp As frm_Game = New frm_Game(wkID)
 
-        Dim fCust As clsFullScreen = New clsFullScreen(CType(frmTemp, Form))
+        Dim fCust As clsFullScreen = New clsFullScreen(frmTemp)
 
         ' The tables are reloaded only when the game form returns OK. The main form's cup view is
         ' refreshed as well.
@@ -483,7 +483,7 @@ Public Class frm_Group
                         Else
                             frmTemp = New frm_Lots(Group)
                         End If
-                        Dim fCust As clsFullScreen = New clsFullScreen(CType(frmTemp, Form))
+                        Dim fCust As clsFullScreen = New clsFullScreen(frmTemp)
                         If frmTemp.ShowDialog() = DialogResult.OK Then
                             LoadData()
                         End If

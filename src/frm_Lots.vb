@@ -56,11 +56,11 @@ Public Class frm_Lots
         Do While dtrSel.Read()
             ' A header row is added whenever the group ID changes, so the ORDER BY on fldGroupID
             ' gives each group one header.
-            If oldGroup <> (CType(dtrSel("fldGroupID"), String)) Then
+            If oldGroup <> CType(dtrSel("fldGroupID"), String) Then
                 Dim newGroup As Resco.Controls.AdvancedList.Row
                 newGroup = New Resco.Controls.AdvancedList.Row(0, 0, 1)
                 newGroup(0) = clsLang.getMessage("lbl_Group") & " " & CType(dtrSel("fldGroupID"), String)
-                oldGroup = (CType(dtrSel("fldGroupID"), String))
+                oldGroup = CType(dtrSel("fldGroupID"), String)
                 ladvCups.DataRows.Add(newGroup)
             End If
             newTemplate = New Resco.Controls.AdvancedList.RowTemplate
@@ -72,7 +72,7 @@ Public Class frm_Lots
             ' Templates 0 and 1 are the header and base row, so clones start at index 2; the 10
             ' cells match the cells of tmplRows.
             newRow = New Resco.Controls.AdvancedList.Row(iPos, iPos, 10)
-            newRow(0) = GetTeamName((CType(dtrSel("fldTeamID"), String)), False)
+            newRow(0) = GetTeamName(CType(dtrSel("fldTeamID"), String), False)
             newRow(1) = clsLang.getMessage("lbl_CalcRank")
             newRow(2) = dtrSel("fldCalcRank")
             newRow(3) = clsLang.getMessage("lbl_LotRank")

@@ -72,8 +72,8 @@ Public Class frm_Overview
 
         cmd = New SqlCeCommand(QRY, _
            clsDBase.conDatabase)
-        cmd.Parameters.AddWithValue("@LangID", CStr(LanguageID))
-        cmd.Parameters.AddWithValue("@CupID", CStr(wkCurrCup))
+        cmd.Parameters.AddWithValue("@LangID", LanguageID)
+        cmd.Parameters.AddWithValue("@CupID", wkCurrCup)
         rdr = cmd.ExecuteReader
         ladvCups.DataRows.Clear()
 
@@ -112,7 +112,7 @@ Public Class frm_Overview
 
         cmd.CommandText = QRY
         cmd.Parameters.Clear()
-        cmd.Parameters.AddWithValue("@CupID", CStr(wkCurrCup))
+        cmd.Parameters.AddWithValue("@CupID", wkCurrCup)
         icntAllGames = cmd.ExecuteScalar()
 
         '1. Runde

@@ -245,7 +245,7 @@ Public Class frm_Tipp
         Dim Tha_Rd As SqlCeDataReader = Nothing
         Dim lookupDate As String = Nothing
         Dim lookupGameType As String = Nothing
-        Dim lookupGame As Object = Nothing
+        Dim lookupGame As Integer
         Dim wkRow As Row
         Dim wkHeaderRow As Row = Nothing
         Dim selectSTR As String
@@ -302,10 +302,10 @@ Public Class frm_Tipp
                 ' Headers are added only when fldGameID is exactly 6 above the last header start,
                 ' so game 7 opens "7 - 12" and game 13 opens "13 - 18". The ORDER BY fldGameID
                 ' keeps this sequence.
-                If CType(Tha_Rd("fldGameID"), Integer) = CType(lookupGame, Integer) + 6 Then
-                    lookupGame = CType(lookupGame, Integer) + 6
+                If CType(Tha_Rd("fldGameID"), Integer) = lookupGame + 6 Then
+                    lookupGame = lookupGame + 6
                     wkHeaderRow = New Row(1, 1, 1)
-                    wkHeaderRow.Item(0) = clsLang.getMessage("lbl_Games") & ": " & CStr(lookupGame) & " - " & CStr(CType(lookupGame, Integer) + 5)
+                    wkHeaderRow.Item(0) = clsLang.getMessage("lbl_Games") & ": " & CStr(lookupGame) & " - " & CStr(lookupGame + 5)
                     ladvFinals.DataRows.Add(wkHeaderRow)
                 End If
             Else
@@ -350,7 +350,7 @@ Public Class frm_Tipp
 
             wkRow.Item(9) = teamName1 & " : " & teamName2
             wkRow.Item(2) = clsLang.getMessage("txt_Result") & ":"
-            wkRow.Item(3) = CType(Tha_Rd("fldTeam1Goals"), Object).ToString().Replace("-1", "-") & " : " & CType(Tha_Rd("fldTeam2Goals"), Object).ToString().Replace("-1", "-")
+            wkRow.Item(3) = Tha_Rd("fldTeam1Goals").ToString().Replace("-1", "-") & " : " & Tha_Rd("fldTeam2Goals").ToString().Replace("-1", "-")
             wkRow.Item(4) = clsLang.getMessage("txt_Tipp") & ":"
             wkRow.Item(5) = "- : -"
             wkRow.Item(6) = clsLang.getMessage("txt_TippPoints") & ":"
@@ -369,7 +369,7 @@ Public Class frm_Tipp
             ' Only the last matching row is kept if the player has several tipps for this cup and
             ' game.
             While (sqlRd.Read)
-                wkRow.Item(5) = CType(sqlRd("fldTeam1Tipp"), Object).ToString().Replace("-1", "-") & " : " & CType(sqlRd("fldTeam2Tipp"), Object).ToString().Replace("-1", "-")
+                wkRow.Item(5) = sqlRd("fldTeam1Tipp").ToString().Replace("-1", "-") & " : " & sqlRd("fldTeam2Tipp").ToString().Replace("-1", "-")
                 wkRow.Item(7) = sqlRd("fldPoints")
             End While
             sqlRd.Close()
@@ -553,8 +553,8 @@ Public Class frm_Tipp
         End Select
         ' "-" on a label becomes -1, the stored value for "no goals entered". A digit-only label
         ' is left unchanged.
-        Dim Tipp1 As Integer = CInt(lblTeam1Goals.Text.ToString().Replace("-", "-1"))
-        Dim Tipp2 As Integer = CInt(lblTeam2Goals.Text.ToString().Replace("-", "-1"))
+        Dim Tipp1 As Integer = CInt(lblTeam1Goals.Text.Replace("-", "-1"))
+        Dim Tipp2 As Integer = CInt(lblTeam2Goals.Text.Replace("-", "-1"))
         Dim Pts As Integer = 0
         ' A tipp with an unset side, or a game without a result, is stored with 0 points. Points
         ' are fixed at save time and are changed later only by the re-scoring in SaveSettings.
@@ -600,7 +600,7 @@ Public Class frm_Tipp
         End Try
 
         ladvFinals.DataRows(rowIndex).Item(7) = Pts
-        ladvFinals.DataRows(rowIndex).Item(5) = CType(lblTeam1Goals.Text, Object).ToString().Replace("-1", "-") & " : " & CType(lblTeam2Goals.Text, Object).ToString().Replace("-1", "-")
+        ladvFinals.DataRows(rowIndex).Item(5) = lblTeam1Goals.Text.Replace("-1", "-") & " : " & lblTeam2Goals.Text.Replace("-1", "-")
         ladvFinals.Enabled = True
 
     End Sub
@@ -626,7 +626,7 @@ Public Class frm_Tipp
 
         ' Cancel restores only the selected label, but the list row is rebuilt from both Tags.
         ' These hold the values from before the keypad opened.
-        ladvFinals.DataRows(rowIndex).Item(5) = CType(lblTeam1Goals.Tag, Object).ToString().Replace("-1", "-") & " : " & CType(lblTeam2Goals.Tag, Object).ToString().Replace("-1", "-")
+        ladvFinals.DataRows(rowIndex).Item(5) = lblTeam1Goals.Tag.ToString().Replace("-1", "-") & " : " & lblTeam2Goals.Tag.ToString().Replace("-1", "-")
         ladvFinals.Enabled = True
 
     End Sub
