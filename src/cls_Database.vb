@@ -24,7 +24,7 @@ Public Class cls_Database
 
         Get
 
-            Dim newID As New OpenNETCF.GuidEx
+            Dim newID As OpenNETCF.GuidEx
 
             newID = OpenNETCF.GuidEx.NewGuid
 

@@ -39,7 +39,7 @@ Public Class cls_LanguageText
 
         If boolError = True Then Return "***ERR LANG***"
 
-        Dim tbl As New DataTable
+        Dim tbl As DataTable
 
         tbl = dsetData.Tables(0)
 

@@ -414,7 +414,6 @@ NoResult:
             'rank abgleich nach punkte
             If i = CInt(dr("fldPoints")) Then
                 iMatchCount = (iMatchCount + 1)
-                Rank = Rank
             Else
                 iMatchCount = (iMatchCount + 1)
                 Rank = iMatchCount
@@ -503,7 +502,6 @@ NoResult:
                         'rank abgleich nach punkte
                         If i = CInt(DView(idx)("fldDirDiff")) Then
                             iMatchCount = (iMatchCount + 1)
-                            Rank = Rank
                         Else
                             iMatchCount = (iMatchCount + 1)
                             Rank = iMatchCount
@@ -539,7 +537,6 @@ NoResult:
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldGShot")) Then
                                 iMatchCount = (iMatchCount + 1)
-                                Rank = Rank
                             Else
                                 iMatchCount = (iMatchCount + 1)
                                 Rank = iMatchCount
@@ -575,7 +572,6 @@ NoResult:
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
                                     iMatchCount = (iMatchCount + 1)
-                                    Rank = Rank
                                 Else
                                     iMatchCount = (iMatchCount + 1)
                                     Rank = iMatchCount
@@ -603,7 +599,6 @@ NoResult:
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldDirDiff")) Then
                                         iMatchCount = (iMatchCount + 1)
-                                        Rank = Rank
                                     Else
                                         iMatchCount = (iMatchCount + 1)
                                         Rank = iMatchCount
@@ -631,7 +626,6 @@ NoResult:
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
                                             iMatchCount = (iMatchCount + 1)
-                                            Rank = Rank
                                         Else
                                             iMatchCount = (iMatchCount + 1)
                                             Rank = iMatchCount
@@ -767,7 +761,6 @@ NoResult:
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
                             iMatchCount = (iMatchCount + 1)
-                            Rank = Rank
                         Else
                             iMatchCount = (iMatchCount + 1)
                             Rank = iMatchCount
@@ -794,7 +787,6 @@ NoResult:
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldGShot")) Then
                                 iMatchCount = (iMatchCount + 1)
-                                Rank = Rank
                             Else
                                 iMatchCount = (iMatchCount + 1)
                                 Rank = iMatchCount
@@ -825,7 +817,6 @@ NoResult:
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
                                     iMatchCount = (iMatchCount + 1)
-                                    Rank = Rank
                                 Else
                                     iMatchCount = (iMatchCount + 1)
                                     Rank = iMatchCount
@@ -852,7 +843,6 @@ NoResult:
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldDirDiff")) Then
                                         iMatchCount = (iMatchCount + 1)
-                                        Rank = Rank
                                     Else
                                         iMatchCount = (iMatchCount + 1)
                                         Rank = iMatchCount
@@ -879,7 +869,6 @@ NoResult:
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
                                             iMatchCount = (iMatchCount + 1)
-                                            Rank = Rank
                                         Else
                                             iMatchCount = (iMatchCount + 1)
                                             Rank = iMatchCount
@@ -987,7 +976,6 @@ NoResult:
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
                             iMatchCount = (iMatchCount + 1)
-                            Rank = Rank
                         Else
                             iMatchCount = (iMatchCount + 1)
                             Rank = iMatchCount
@@ -1014,7 +1002,6 @@ NoResult:
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldGShot")) Then
                                 iMatchCount = (iMatchCount + 1)
-                                Rank = Rank
                             Else
                                 iMatchCount = (iMatchCount + 1)
                                 Rank = iMatchCount
@@ -1045,7 +1032,6 @@ NoResult:
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
                                     iMatchCount = (iMatchCount + 1)
-                                    Rank = Rank
                                 Else
                                     iMatchCount = (iMatchCount + 1)
                                     Rank = iMatchCount
@@ -1072,7 +1058,6 @@ NoResult:
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldDirDiff")) Then
                                         iMatchCount = (iMatchCount + 1)
-                                        Rank = Rank
                                     Else
                                         iMatchCount = (iMatchCount + 1)
                                         Rank = iMatchCount
@@ -1099,7 +1084,6 @@ NoResult:
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
                                             iMatchCount = (iMatchCount + 1)
-                                            Rank = Rank
                                         Else
                                             iMatchCount = (iMatchCount + 1)
                                             Rank = iMatchCount
@@ -1401,7 +1385,6 @@ NoResult:
             'rank abgleich nach punkte
             If i = CInt(dr("fldPoints")) Then
                 iMatchCount = (iMatchCount + 1)
-                Rank = Rank
             Else
                 iMatchCount = (iMatchCount + 1)
                 Rank = iMatchCount
@@ -1465,7 +1448,6 @@ NoResult:
                         'rank abgleich nach punkte
                         If i = CInt(DView(idx)("fldDirDiff")) Then
                             iMatchCount = (iMatchCount + 1)
-                            Rank = Rank
                         Else
                             iMatchCount = (iMatchCount + 1)
                             Rank = iMatchCount
@@ -1498,7 +1480,6 @@ NoResult:
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldPoints")) Then
                                 iMatchCount = (iMatchCount + 1)
-                                Rank = Rank
                             Else
                                 iMatchCount = (iMatchCount + 1)
                                 Rank = iMatchCount
@@ -1527,7 +1508,6 @@ NoResult:
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldDirDiff")) Then
                                     iMatchCount = (iMatchCount + 1)
-                                    Rank = Rank
                                 Else
                                     iMatchCount = (iMatchCount + 1)
                                     Rank = iMatchCount
@@ -1555,7 +1535,6 @@ NoResult:
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldGShot")) Then
                                         iMatchCount = (iMatchCount + 1)
-                                        Rank = Rank
                                     Else
                                         iMatchCount = (iMatchCount + 1)
                                         Rank = iMatchCount
@@ -1591,7 +1570,6 @@ NoResult:
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
                                             iMatchCount = (iMatchCount + 1)
-                                            Rank = Rank
                                         Else
                                             iMatchCount = (iMatchCount + 1)
                                             Rank = iMatchCount
@@ -1623,7 +1601,6 @@ NoResult:
                                         For idx = 0 To DrowsAfter
                                             If i = CInt(DView(idx)("fldQuerPoints")) Then
                                                 iMatchCount = (iMatchCount + 1)
-                                                Rank = Rank
                                             Else
                                                 iMatchCount = (iMatchCount + 1)
                                                 Rank = iMatchCount
@@ -1741,7 +1718,6 @@ NoResult:
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
                             iMatchCount = (iMatchCount + 1)
-                            Rank = Rank
                         Else
                             iMatchCount = (iMatchCount + 1)
                             Rank = iMatchCount
@@ -1773,7 +1749,6 @@ NoResult:
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldDirDiff")) Then
                                 iMatchCount = (iMatchCount + 1)
-                                Rank = Rank
                             Else
                                 iMatchCount = (iMatchCount + 1)
                                 Rank = iMatchCount
@@ -1806,7 +1781,6 @@ NoResult:
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
                                     iMatchCount = (iMatchCount + 1)
-                                    Rank = Rank
                                 Else
                                     iMatchCount = (iMatchCount + 1)
                                     Rank = iMatchCount
@@ -1839,7 +1813,6 @@ NoResult:
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldGShot")) Then
                                         iMatchCount = (iMatchCount + 1)
-                                        Rank = Rank
                                     Else
                                         iMatchCount = (iMatchCount + 1)
                                         Rank = iMatchCount
@@ -1871,7 +1844,6 @@ NoResult:
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
                                             iMatchCount = (iMatchCount + 1)
-                                            Rank = Rank
                                         Else
                                             iMatchCount = (iMatchCount + 1)
                                             Rank = iMatchCount
@@ -1901,7 +1873,6 @@ NoResult:
                                         For idx = 0 To DrowsAfter
                                             If i = CInt(DView(idx)("fldQuerPoints")) Then
                                                 iMatchCount = (iMatchCount + 1)
-                                                Rank = Rank
                                             Else
                                                 iMatchCount = (iMatchCount + 1)
                                                 Rank = iMatchCount
@@ -2012,7 +1983,6 @@ NoResult:
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
                             iMatchCount = (iMatchCount + 1)
-                            Rank = Rank
                         Else
                             iMatchCount = (iMatchCount + 1)
                             Rank = iMatchCount
@@ -2044,7 +2014,6 @@ NoResult:
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldPoints")) Then
                                 iMatchCount = (iMatchCount + 1)
-                                Rank = Rank
                             Else
                                 iMatchCount = (iMatchCount + 1)
                                 Rank = iMatchCount
@@ -2072,7 +2041,6 @@ NoResult:
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldDirDiff")) Then
                                     iMatchCount = (iMatchCount + 1)
-                                    Rank = Rank
                                 Else
                                     iMatchCount = (iMatchCount + 1)
                                     Rank = iMatchCount
@@ -2100,7 +2068,6 @@ NoResult:
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldGShot")) Then
                                         iMatchCount = (iMatchCount + 1)
-                                        Rank = Rank
                                     Else
                                         iMatchCount = (iMatchCount + 1)
                                         Rank = iMatchCount
@@ -2132,7 +2099,6 @@ NoResult:
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
                                             iMatchCount = (iMatchCount + 1)
-                                            Rank = Rank
                                         Else
                                             iMatchCount = (iMatchCount + 1)
                                             Rank = iMatchCount
@@ -2163,7 +2129,6 @@ NoResult:
                                         For idx = 0 To DrowsAfter
                                             If i = CInt(DView(idx)("fldQuerPoints")) Then
                                                 iMatchCount = (iMatchCount + 1)
-                                                Rank = Rank
                                             Else
                                                 iMatchCount = (iMatchCount + 1)
                                                 Rank = iMatchCount
@@ -2295,7 +2260,6 @@ NoResult:
         Dim r As DataRow
         Dim rr As DataRow
         Dim idx As Integer
-        Dim i As Integer
         Dim DrowsAfter As Integer
         DirResultTable.TableName = "tmpDirRanking"
         DirResultTable.Columns.Add("fldTeamID")
@@ -2303,19 +2267,19 @@ NoResult:
         DirResultTable.Columns.Add("fldPoints")
         With DirResultTable.Columns.Add()
             .ColumnName = "fldGShot"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
         With DirResultTable.Columns.Add()
             .ColumnName = "fldGGot"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
         With DirResultTable.Columns.Add()
             .ColumnName = "fldDirDiff"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
         With DirResultTable.Columns.Add()
             .ColumnName = "fldQuerPoints"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
 
         While dr.Read
@@ -2395,26 +2359,24 @@ NoResult:
         dr = cmdRead.ExecuteReader
         Dim DirResultTable As New DataTable
         Dim r As DataRow
-        Dim i As Integer
-        Dim DrowsAfter As Integer
         DirResultTable.TableName = "tmpDirRanking"
         DirResultTable.Columns.Add("fldTeamID")
         DirResultTable.Columns.Add("fldRank")
         With DirResultTable.Columns.Add()
             .ColumnName = "fldGShot"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
         With DirResultTable.Columns.Add()
             .ColumnName = "fldGGot"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
         With DirResultTable.Columns.Add()
             .ColumnName = "fldDirDiff"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
         With DirResultTable.Columns.Add()
             .ColumnName = "fldQuerPoints"
-            .DataType = i.GetType
+            .DataType = GetType(Integer)
         End With
 
         While dr.Read
@@ -2431,7 +2393,6 @@ NoResult:
         End While
         dr.Close()
         dr.Dispose()
-        DrowsAfter = DirResultTable.Rows.Count - 1
 
         ' This lookup uses fldTeamID and cup only, so it depends on a team ID appearing once per
         ' cup in tblGroups.

@@ -45,7 +45,7 @@ Public Class frm_Cups
 
         ' The clone copies the black and white colours of cells 0 and 1, so only the row colours
         ' differ when selected.
-        Dim template2 As RowTemplate = New RowTemplate()
+        Dim template2 As RowTemplate
         'template1 is your original template definition
         template2 = ladvCups.Templates(0).Clone()
         ladvCups.Templates.Insert(1, template2)

@@ -35,7 +35,7 @@ Public Class frm_Group
         'load all Images
         CType(Me.advL_MenuSys.Templates(0).CellTemplates(0), Resco.Controls.AdvancedList.ImageCell).ImageList = frmMain.limg24
 
-        Dim wkTempRowTemplate As New Resco.Controls.AdvancedList.RowTemplate
+        Dim wkTempRowTemplate As Resco.Controls.AdvancedList.RowTemplate
         ' From the designer, template 0 is the team row and template 1 the group caption row. The
         ' clone goes to index 2 and becomes the header template.
         wkTempRowTemplate = ladvGroupOverview.Templates(0).Clone
@@ -68,7 +68,6 @@ Public Class frm_Group
             ' "XXX" in the header text is replaced by the group ID, and "|" separates the cells.
             ladvGroupOverview.HeaderRow = New Resco.Controls.AdvancedList.HeaderRow(2, clsLang.getMessage("lbl_HeaderGroup").Replace("XXX", Group).Split(CChar("|")))
 
-            wkTempRowTemplate = New Resco.Controls.AdvancedList.RowTemplate
             wkTempRowTemplate = ladvGroupGames.Templates(0).Clone
             wkTempRowTemplate.BackColor = Color.Green
             wkTempRowTemplate.ForeColor = Color.Snow

@@ -63,7 +63,6 @@ Public Class frm_Lots
                 oldGroup = CType(dtrSel("fldGroupID"), String)
                 ladvCups.DataRows.Add(newGroup)
             End If
-            newTemplate = New Resco.Controls.AdvancedList.RowTemplate
             ' Each data row gets its own clone of the row template because the chosen rank is
             ' shown by changing cell template colours; a shared template would mark every row
             ' alike.

@@ -36,7 +36,7 @@ Public Class frm_Overview
 
         CType(ladvCups.Templates(0).CellTemplates(12), Resco.Controls.AdvancedList.ImageCell).ImageList = frmMain.limg16
 
-        Dim templCups As New Resco.Controls.AdvancedList.RowTemplate
+        Dim templCups As Resco.Controls.AdvancedList.RowTemplate
 
         ' Cloning lets template 1 take its own colours without changing template 0.
         templCups = Me.ladvCups.Templates(0).Clone()
@@ -108,7 +108,6 @@ Public Class frm_Overview
         'Ergebnisse ##############################################################################################
 
         QRY = "SELECT COUNT(*) FROM tblGames WHERE fldYearID = @CupID"
-        QRY = QRY & ""
 
         cmd.CommandText = QRY
         cmd.Parameters.Clear()

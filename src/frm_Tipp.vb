@@ -233,7 +233,6 @@ Public Class frm_Tipp
         pbxBack.Visible = True
         Application.DoEvents()
 
-        wkRowTemplate = New RowTemplate
         wkRowTemplate = ladvFinals.Templates(0).Clone()
         wkRowTemplate.BackColor = Color.Green
         wkRowTemplate.ForeColor = Color.Snow

@@ -62,9 +62,8 @@ Partial Public Class frm_Update
                 dirs.Add(di.FullName)
             End If
         Next
-        Dim length As Integer = (dirs.Count - 1)
-        Dim s() As String = New String((length)) {}
-        For i As Integer = 0 To length Step 1
+        Dim s(dirs.Count - 1) As String
+        For i As Integer = 0 To dirs.Count - 1
             s(i) = CType(dirs(i), String)
         Next
 
@@ -148,7 +147,6 @@ Partial Public Class frm_Update
         End If
     End Function
     Private Sub fileSearch()
-        Dim count As Integer
         Try
             CType(detView.Items("cbxFiles"), Resco.Controls.DetailView.ItemComboBox).Clear()
             'Pfad auslesen
@@ -160,8 +158,7 @@ Partial Public Class frm_Update
             End If
             Dim r() As System.IO.FileInfo = di.GetFiles("*.Cres")
 
-            count = r.GetUpperBound(0)
-            For count = 0 To count
+            For count As Integer = 0 To r.GetUpperBound(0)
                 CType(detView.Items("cbxFiles"), Resco.Controls.DetailView.ItemComboBox).Add(r(count).Name)
             Next
             'Item Enabled
