@@ -225,9 +225,9 @@ archiv_tip:
         Dim tmpRank As Integer
 
         'T1ID SETZEN
-        ssql = ("UPDATE tblGames SET fldTeam1ID = fldTeam1Type WHERE (fldTeam1Type = '" & _
-              ("S" & sGameType.Substring(0, 1)) & "' OR fldTeam1Type = '" & _
-              ("Z" & sGameType.Substring(0, 1))) & "') AND fldYearID = '" & _
+        ssql = "UPDATE tblGames SET fldTeam1ID = fldTeam1Type WHERE (fldTeam1Type = '" & _
+              "S" & sGameType.Substring(0, 1) & "' OR fldTeam1Type = '" & _
+              "Z" & sGameType.Substring(0, 1) & "') AND fldYearID = '" & _
               wkCurrCup & "'"
         ' Runs the reset built above. Every knockout slot fed by this group goes back to its
         ' placeholder, which is the slot type code itself: type "S" plus the group ID for place 1,
@@ -238,15 +238,15 @@ archiv_tip:
         cmd.ExecuteNonQuery()
 
         'T2ID SETZEN
-        ssql = ("UPDATE tblGames SET fldTeam2ID = fldTeam2Type WHERE (fldTeam2Type = '" & _
-              ("S" & sGameType.Substring(0, 1)) & "' OR fldTeam2Type = '" & _
-         ("Z" & sGameType.Substring(0, 1))) & "') AND fldYearID = '" & wkCurrCup & "'"
+        ssql = "UPDATE tblGames SET fldTeam2ID = fldTeam2Type WHERE (fldTeam2Type = '" & _
+              "S" & sGameType.Substring(0, 1) & "' OR fldTeam2Type = '" & _
+         "Z" & sGameType.Substring(0, 1) & "') AND fldYearID = '" & wkCurrCup & "'"
         cmd = New SqlCeCommand(ssql, clsDBase.conDatabase)
         cmd.ExecuteNonQuery()
 
         'group nehmen und punkte update/aktualisieren
         ssql = "SELECT * FROM tblGroups WHERE fldGroupID = '" & sGameType.Substring(0, 1) & "'"
-        ssql = (ssql & " AND fldYearID = '" & wkCurrCup) & "'"
+        ssql = ssql & " AND fldYearID = '" & wkCurrCup & "'"
         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
         dr = cmdRead.ExecuteReader
         ' idx counts the team rows of the group. It later gives the number of games a complete
@@ -279,9 +279,9 @@ archiv_tip:
             ' Only games whose fldGameType equals sGameType in full are counted. A team is found
             ' by its fldGroupNumber in the type columns, not by its team ID, so the type columns
             ' of group games must hold the tblGroups fldGroupNumber.
-            ssql = (ssql & "' AND fldYearID = '" & wkCurrCup) & "' AND " & _
+            ssql = ssql & "' AND fldYearID = '" & wkCurrCup & "' AND " & _
                   "(fldTeam1Type = '" & CStr(dr("fldGroupNumber"))
-            ssql = (ssql & "' OR fldTeam2Type = '" & CStr(dr("fldGroupNumber"))) & "')"
+            ssql = ssql & "' OR fldTeam2Type = '" & CStr(dr("fldGroupNumber")) & "')"
             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
             dr2 = cmdRead.ExecuteReader
 
@@ -317,7 +317,7 @@ archiv_tip:
                 End If
 
                 'played games add one
-                PlayedGames = (PlayedGames + 1)
+                PlayedGames = PlayedGames + 1
                 ' The team is the first side when fldTeam1Type equals its group number; otherwise
                 ' the query guarantees it is in fldTeam2Type. A win gives 3 points, a draw 1 and a
                 ' loss 0. Example: results 2:1, 1:1 and 0:2 give fldGameCount 3, fldPoints 4, one
@@ -326,41 +326,41 @@ archiv_tip:
                     'team1
                     If CInt(dr2("fldTeam1Goals")) = CInt(dr2("fldTeam2Goals")) Then
                         'remis
-                        Points = (Points + 1)
-                        Drawn = (Drawn + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam1Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam2Goals")))
+                        Points = Points + 1
+                        Drawn = Drawn + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam1Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam2Goals"))
                     ElseIf CInt(dr2("fldTeam1Goals")) > CInt(dr2("fldTeam2Goals")) Then
                         'win
-                        Points = (Points + 3)
-                        Won = (Won + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam1Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam2Goals")))
+                        Points = Points + 3
+                        Won = Won + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam1Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam2Goals"))
                     Else
                         'lost
-                        Lost = (Lost + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam1Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam2Goals")))
+                        Lost = Lost + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam1Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam2Goals"))
                     End If
                 Else
                     'team2
                     If CInt(dr2("fldTeam2Goals")) = CInt(dr2("fldTeam1Goals")) Then
                         'remis
-                        Points = (Points + 1)
-                        Drawn = (Drawn + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam2Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam1Goals")))
+                        Points = Points + 1
+                        Drawn = Drawn + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam2Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam1Goals"))
                     ElseIf CInt(dr2("fldTeam2Goals")) > CInt(dr2("fldTeam1Goals")) Then
                         'win
-                        Points = (Points + 3)
-                        Won = (Won + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam2Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam1Goals")))
+                        Points = Points + 3
+                        Won = Won + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam2Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam1Goals"))
                     Else
                         'lost
-                        Lost = (Lost + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam2Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam1Goals")))
+                        Lost = Lost + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam2Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam1Goals"))
                     End If
                 End If
 NoResult:
@@ -413,9 +413,9 @@ NoResult:
         While dr.Read
             'rank abgleich nach punkte
             If i = CInt(dr("fldPoints")) Then
-                iMatchCount = (iMatchCount + 1)
+                iMatchCount = iMatchCount + 1
             Else
-                iMatchCount = (iMatchCount + 1)
+                iMatchCount = iMatchCount + 1
                 Rank = iMatchCount
             End If
             ' i keeps the previous team's points. The equality test above gives shared ranks only
@@ -501,9 +501,9 @@ NoResult:
                     For idx = 0 To DrowsAfter
                         'rank abgleich nach punkte
                         If i = CInt(DView(idx)("fldDirDiff")) Then
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                         Else
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                             Rank = iMatchCount
                         End If
                         i = DView(idx)("fldDirDiff")
@@ -536,9 +536,9 @@ NoResult:
                         iMatchCount = 0
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldGShot")) Then
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                             Else
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                                 Rank = iMatchCount
                             End If
                             i = DView(idx)("fldGShot")
@@ -571,9 +571,9 @@ NoResult:
                             iMatchCount = 0
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                 Else
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                     Rank = iMatchCount
                                 End If
                                 i = DView(idx)("fldPoints")
@@ -598,9 +598,9 @@ NoResult:
                                 iMatchCount = 0
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldDirDiff")) Then
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                     Else
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                         Rank = iMatchCount
                                     End If
                                     i = DView(idx)("fldDirDiff")
@@ -625,9 +625,9 @@ NoResult:
                                     iMatchCount = 0
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                         Else
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                             Rank = iMatchCount
                                         End If
                                         i = DView(idx)("fldGShot")
@@ -760,9 +760,9 @@ NoResult:
                     iMatchCount = 1
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                         Else
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                             Rank = iMatchCount
                         End If
                         i = DView(idx)("fldDirDiff")
@@ -786,9 +786,9 @@ NoResult:
                         iMatchCount = 1
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldGShot")) Then
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                             Else
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                                 Rank = iMatchCount
                             End If
                             i = DView(idx)("fldGShot")
@@ -816,9 +816,9 @@ NoResult:
                             iMatchCount = 1
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                 Else
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                     Rank = iMatchCount
                                 End If
                                 i = DView(idx)("fldPoints")
@@ -842,9 +842,9 @@ NoResult:
                                 iMatchCount = 1
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldDirDiff")) Then
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                     Else
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                         Rank = iMatchCount
                                     End If
                                     i = DView(idx)("fldDirDiff")
@@ -868,9 +868,9 @@ NoResult:
                                     iMatchCount = 1
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                         Else
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                             Rank = iMatchCount
                                         End If
                                         i = DView(idx)("fldGShot")
@@ -975,9 +975,9 @@ NoResult:
                     iMatchCount = 2
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                         Else
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                             Rank = iMatchCount
                         End If
                         i = DView(idx)("fldDirDiff")
@@ -1001,9 +1001,9 @@ NoResult:
                         iMatchCount = 2
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldGShot")) Then
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                             Else
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                                 Rank = iMatchCount
                             End If
                             i = DView(idx)("fldGShot")
@@ -1031,9 +1031,9 @@ NoResult:
                             iMatchCount = 2
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                 Else
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                     Rank = iMatchCount
                                 End If
                                 i = DView(idx)("fldPoints")
@@ -1057,9 +1057,9 @@ NoResult:
                                 iMatchCount = 2
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldDirDiff")) Then
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                     Else
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                         Rank = iMatchCount
                                     End If
                                     i = DView(idx)("fldDirDiff")
@@ -1083,9 +1083,9 @@ NoResult:
                                     iMatchCount = 2
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                         Else
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                             Rank = iMatchCount
                                         End If
                                         i = DView(idx)("fldGShot")
@@ -1221,9 +1221,9 @@ NoResult:
         Dim tmpRank As Integer
 
         'T1ID SETZEN
-        ssql = ("UPDATE tblGames SET fldTeam1ID = fldTeam1Type WHERE (fldTeam1Type = '" & _
-              ("S" & sGameType.Substring(0, 1)) & "' OR fldTeam1Type = '" & _
-              ("Z" & sGameType.Substring(0, 1))) & "') AND fldYearID = '" & _
+        ssql = "UPDATE tblGames SET fldTeam1ID = fldTeam1Type WHERE (fldTeam1Type = '" & _
+              "S" & sGameType.Substring(0, 1) & "' OR fldTeam1Type = '" & _
+              "Z" & sGameType.Substring(0, 1) & "') AND fldYearID = '" & _
               wkCurrCup & "'"
         ' As in CalcRankWM, the bracket slots of this group go back to their placeholders before
         ' the table is rebuilt.
@@ -1231,15 +1231,15 @@ NoResult:
         cmd.ExecuteNonQuery()
 
         'T2ID SETZEN
-        ssql = ("UPDATE tblGames SET fldTeam2ID = fldTeam2Type WHERE (fldTeam2Type = '" & _
-              ("S" & sGameType.Substring(0, 1)) & "' OR fldTeam2Type = '" & _
-         ("Z" & sGameType.Substring(0, 1))) & "') AND fldYearID = '" & wkCurrCup & "'"
+        ssql = "UPDATE tblGames SET fldTeam2ID = fldTeam2Type WHERE (fldTeam2Type = '" & _
+              "S" & sGameType.Substring(0, 1) & "' OR fldTeam2Type = '" & _
+         "Z" & sGameType.Substring(0, 1) & "') AND fldYearID = '" & wkCurrCup & "'"
         cmd = New SqlCeCommand(ssql, clsDBase.conDatabase)
         cmd.ExecuteNonQuery()
 
         'group nehmen und punkte update/aktualisieren
         ssql = "SELECT * FROM tblGroups WHERE fldGroupID = '" & sGameType.Substring(0, 1) & "'"
-        ssql = (ssql & " AND fldYearID = '" & wkCurrCup) & "'"
+        ssql = ssql & " AND fldYearID = '" & wkCurrCup & "'"
         cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
         dr = cmdRead.ExecuteReader
         idx = 0
@@ -1263,9 +1263,9 @@ NoResult:
 
             'spiele nehmen
             ssql = "SELECT * FROM tblGames WHERE fldGameType = '" & sGameType
-            ssql = (ssql & "' AND fldYearID = '" & wkCurrCup) & "' AND " & _
+            ssql = ssql & "' AND fldYearID = '" & wkCurrCup & "' AND " & _
                   "(fldTeam1Type = '" & CStr(dr("fldGroupNumber"))
-            ssql = (ssql & "' OR fldTeam2Type = '" & CStr(dr("fldGroupNumber"))) & "')"
+            ssql = ssql & "' OR fldTeam2Type = '" & CStr(dr("fldGroupNumber")) & "')"
             cmdRead = New SqlCeCommand(ssql, clsDBase.conDatabase)
             dr2 = cmdRead.ExecuteReader
 
@@ -1301,46 +1301,46 @@ NoResult:
                 End If
 
                 'played games add one
-                PlayedGames = (PlayedGames + 1)
+                PlayedGames = PlayedGames + 1
                 If CStr(dr2("fldTeam1Type")) = CStr(dr("fldGroupNumber")) Then
                     'team1
                     If CInt(dr2("fldTeam1Goals")) = CInt(dr2("fldTeam2Goals")) Then
                         'remis
-                        Points = (Points + 1)
-                        Drawn = (Drawn + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam1Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam2Goals")))
+                        Points = Points + 1
+                        Drawn = Drawn + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam1Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam2Goals"))
                     ElseIf CInt(dr2("fldTeam1Goals")) > CInt(dr2("fldTeam2Goals")) Then
                         'win
-                        Points = (Points + 3)
-                        Won = (Won + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam1Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam2Goals")))
+                        Points = Points + 3
+                        Won = Won + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam1Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam2Goals"))
                     Else
                         'lost
-                        Lost = (Lost + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam1Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam2Goals")))
+                        Lost = Lost + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam1Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam2Goals"))
                     End If
                 Else
                     'team2
                     If CInt(dr2("fldTeam2Goals")) = CInt(dr2("fldTeam1Goals")) Then
                         'remis
-                        Points = (Points + 1)
-                        Drawn = (Drawn + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam2Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam1Goals")))
+                        Points = Points + 1
+                        Drawn = Drawn + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam2Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam1Goals"))
                     ElseIf CInt(dr2("fldTeam2Goals")) > CInt(dr2("fldTeam1Goals")) Then
                         'win
-                        Points = (Points + 3)
-                        Won = (Won + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam2Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam1Goals")))
+                        Points = Points + 3
+                        Won = Won + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam2Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam1Goals"))
                     Else
                         'lost
-                        Lost = (Lost + 1)
-                        GoalsShot = (GoalsShot + CInt(dr2("fldTeam2Goals")))
-                        GoalsGot = (GoalsGot + CInt(dr2("fldTeam1Goals")))
+                        Lost = Lost + 1
+                        GoalsShot = GoalsShot + CInt(dr2("fldTeam2Goals"))
+                        GoalsGot = GoalsGot + CInt(dr2("fldTeam1Goals"))
                     End If
                 End If
 NoResult:
@@ -1384,9 +1384,9 @@ NoResult:
         While dr.Read
             'rank abgleich nach punkte
             If i = CInt(dr("fldPoints")) Then
-                iMatchCount = (iMatchCount + 1)
+                iMatchCount = iMatchCount + 1
             Else
-                iMatchCount = (iMatchCount + 1)
+                iMatchCount = iMatchCount + 1
                 Rank = iMatchCount
             End If
             i = dr("fldPoints")
@@ -1447,9 +1447,9 @@ NoResult:
                     For idx = 0 To DrowsAfter
                         'rank abgleich nach punkte
                         If i = CInt(DView(idx)("fldDirDiff")) Then
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                         Else
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                             Rank = iMatchCount
                         End If
                         i = DView(idx)("fldDirDiff")
@@ -1479,9 +1479,9 @@ NoResult:
                         iMatchCount = 0
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldPoints")) Then
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                             Else
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                                 Rank = iMatchCount
                             End If
                             i = DView(idx)("fldPoints")
@@ -1507,9 +1507,9 @@ NoResult:
                             iMatchCount = 0
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldDirDiff")) Then
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                 Else
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                     Rank = iMatchCount
                                 End If
                                 i = DView(idx)("fldDirDiff")
@@ -1534,9 +1534,9 @@ NoResult:
                                 iMatchCount = 0
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldGShot")) Then
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                     Else
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                         Rank = iMatchCount
                                     End If
                                     i = DView(idx)("fldGShot")
@@ -1569,9 +1569,9 @@ NoResult:
                                     iMatchCount = 0
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                         Else
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                             Rank = iMatchCount
                                         End If
                                         i = DView(idx)("fldGShot")
@@ -1600,9 +1600,9 @@ NoResult:
                                         iMatchCount = 0
                                         For idx = 0 To DrowsAfter
                                             If i = CInt(DView(idx)("fldQuerPoints")) Then
-                                                iMatchCount = (iMatchCount + 1)
+                                                iMatchCount = iMatchCount + 1
                                             Else
-                                                iMatchCount = (iMatchCount + 1)
+                                                iMatchCount = iMatchCount + 1
                                                 Rank = iMatchCount
                                             End If
                                             i = DView(idx)("fldQuerPoints")
@@ -1717,9 +1717,9 @@ NoResult:
                     iMatchCount = 1
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                         Else
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                             Rank = iMatchCount
                         End If
                         i = DView(idx)("fldDirDiff")
@@ -1748,9 +1748,9 @@ NoResult:
                         iMatchCount = 1
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldDirDiff")) Then
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                             Else
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                                 Rank = iMatchCount
                             End If
                             i = DView(idx)("fldDirDiff")
@@ -1780,9 +1780,9 @@ NoResult:
                             iMatchCount = 1
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldPoints")) Then
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                 Else
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                     Rank = iMatchCount
                                 End If
                                 i = DView(idx)("fldPoints")
@@ -1812,9 +1812,9 @@ NoResult:
                                 iMatchCount = 1
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldGShot")) Then
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                     Else
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                         Rank = iMatchCount
                                     End If
                                     i = DView(idx)("fldGShot")
@@ -1843,9 +1843,9 @@ NoResult:
                                     iMatchCount = 1
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                         Else
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                             Rank = iMatchCount
                                         End If
                                         i = DView(idx)("fldGShot")
@@ -1872,9 +1872,9 @@ NoResult:
                                         iMatchCount = 1
                                         For idx = 0 To DrowsAfter
                                             If i = CInt(DView(idx)("fldQuerPoints")) Then
-                                                iMatchCount = (iMatchCount + 1)
+                                                iMatchCount = iMatchCount + 1
                                             Else
-                                                iMatchCount = (iMatchCount + 1)
+                                                iMatchCount = iMatchCount + 1
                                                 Rank = iMatchCount
                                             End If
                                             i = DView(idx)("fldQuerPoints")
@@ -1982,9 +1982,9 @@ NoResult:
                     iMatchCount = 2
                     For idx = 0 To DrowsAfter
                         If i = CInt(DView(idx)("fldDirDiff")) Then
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                         Else
-                            iMatchCount = (iMatchCount + 1)
+                            iMatchCount = iMatchCount + 1
                             Rank = iMatchCount
                         End If
                         i = DView(idx)("fldDirDiff")
@@ -2013,9 +2013,9 @@ NoResult:
                         iMatchCount = 2
                         For idx = 0 To DrowsAfter
                             If i = CInt(DView(idx)("fldPoints")) Then
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                             Else
-                                iMatchCount = (iMatchCount + 1)
+                                iMatchCount = iMatchCount + 1
                                 Rank = iMatchCount
                             End If
                             i = DView(idx)("fldPoints")
@@ -2040,9 +2040,9 @@ NoResult:
                             iMatchCount = 2
                             For idx = 0 To DrowsAfter
                                 If i = CInt(DView(idx)("fldDirDiff")) Then
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                 Else
-                                    iMatchCount = (iMatchCount + 1)
+                                    iMatchCount = iMatchCount + 1
                                     Rank = iMatchCount
                                 End If
                                 i = DView(idx)("fldDirDiff")
@@ -2067,9 +2067,9 @@ NoResult:
                                 iMatchCount = 2
                                 For idx = 0 To DrowsAfter
                                     If i = CInt(DView(idx)("fldGShot")) Then
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                     Else
-                                        iMatchCount = (iMatchCount + 1)
+                                        iMatchCount = iMatchCount + 1
                                         Rank = iMatchCount
                                     End If
                                     i = DView(idx)("fldGShot")
@@ -2098,9 +2098,9 @@ NoResult:
                                     iMatchCount = 2
                                     For idx = 0 To DrowsAfter
                                         If i = CInt(DView(idx)("fldGShot")) Then
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                         Else
-                                            iMatchCount = (iMatchCount + 1)
+                                            iMatchCount = iMatchCount + 1
                                             Rank = iMatchCount
                                         End If
                                         i = DView(idx)("fldGShot")
@@ -2128,9 +2128,9 @@ NoResult:
                                         iMatchCount = 2
                                         For idx = 0 To DrowsAfter
                                             If i = CInt(DView(idx)("fldQuerPoints")) Then
-                                                iMatchCount = (iMatchCount + 1)
+                                                iMatchCount = iMatchCount + 1
                                             Else
-                                                iMatchCount = (iMatchCount + 1)
+                                                iMatchCount = iMatchCount + 1
                                                 Rank = iMatchCount
                                             End If
                                             i = DView(idx)("fldQuerPoints")
