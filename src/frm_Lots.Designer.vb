@@ -91,7 +91,7 @@ Partial Class frm_Lots
         cbxCup.LabelFont = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
         cbxCup.LabelHeight = 16
         cbxCup.Name = "cbxCup"
-        cbxCup.Style = CType(1, Resco.Controls.DetailView.RescoItemStyle)
+        cbxCup.Style = Resco.Controls.DetailView.RescoItemStyle.Frame
         cbxCup.TextFont = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular)
         Me.detView.Items.Add(cbxCup)
         Me.detView.LabelWidth = 103
@@ -124,12 +124,12 @@ Partial Class frm_Lots
         Me.ladvCups.Border = False
         Me.ladvCups.GridColor = System.Drawing.Color.Black
         Me.ladvCups.Location = New System.Drawing.Point(2, 34)
-        Me.ladvCups.SelectionMode = CType(2, Resco.Controls.AdvancedList.SelectionMode)
+        Me.ladvCups.SelectionMode = Resco.Controls.AdvancedList.SelectionMode.FullRow
         Me.ladvCups.Size = New System.Drawing.Size(236, 260)
         '
         'tmplHeader
         '
-        tmplHeaderCell.Alignment = CType(2, Resco.Controls.AdvancedList.Alignment)
+        tmplHeaderCell.Alignment = Resco.Controls.AdvancedList.Alignment.BottomLeft
         tmplHeaderCell.AutoHeight = False
         tmplHeaderCell.BackColor = System.Drawing.Color.Black
         tmplHeaderCell.Bounds = New System.Drawing.Rectangle(0, 0, -1, 16)
@@ -176,10 +176,10 @@ Partial Class frm_Lots
         '
         'txt1
         '
-        txt1.Alignment = CType(0, Resco.Controls.AdvancedList.Alignment)
+        txt1.Alignment = Resco.Controls.AdvancedList.Alignment.TopLeft
         txt1.AutoHeight = False
         txt1.BackColor = System.Drawing.Color.White
-        txt1.Border = CType(3, Resco.Controls.AdvancedList.BorderType)
+        txt1.Border = Resco.Controls.AdvancedList.BorderType.SingleBorder
         txt1.Bounds = New System.Drawing.Rectangle(137, 32, 20, 16)
         txt1.CellSource.ConstantData = "1"
         txt1.ForeColor = System.Drawing.Color.Black
@@ -188,10 +188,10 @@ Partial Class frm_Lots
         '
         'txt2
         '
-        txt2.Alignment = CType(0, Resco.Controls.AdvancedList.Alignment)
+        txt2.Alignment = Resco.Controls.AdvancedList.Alignment.TopLeft
         txt2.AutoHeight = False
         txt2.BackColor = System.Drawing.Color.White
-        txt2.Border = CType(3, Resco.Controls.AdvancedList.BorderType)
+        txt2.Border = Resco.Controls.AdvancedList.BorderType.SingleBorder
         txt2.Bounds = New System.Drawing.Rectangle(157, 32, 20, 16)
         txt2.CellSource.ConstantData = "2"
         txt2.ForeColor = System.Drawing.Color.Black
@@ -200,10 +200,10 @@ Partial Class frm_Lots
         '
         'txt3
         '
-        txt3.Alignment = CType(0, Resco.Controls.AdvancedList.Alignment)
+        txt3.Alignment = Resco.Controls.AdvancedList.Alignment.TopLeft
         txt3.AutoHeight = False
         txt3.BackColor = System.Drawing.Color.White
-        txt3.Border = CType(3, Resco.Controls.AdvancedList.BorderType)
+        txt3.Border = Resco.Controls.AdvancedList.BorderType.SingleBorder
         txt3.Bounds = New System.Drawing.Rectangle(177, 32, 20, 16)
         txt3.CellSource.ConstantData = "3"
         txt3.ForeColor = System.Drawing.Color.Black
@@ -212,10 +212,10 @@ Partial Class frm_Lots
         '
         'txt4
         '
-        txt4.Alignment = CType(0, Resco.Controls.AdvancedList.Alignment)
+        txt4.Alignment = Resco.Controls.AdvancedList.Alignment.TopLeft
         txt4.AutoHeight = False
         txt4.BackColor = System.Drawing.Color.White
-        txt4.Border = CType(3, Resco.Controls.AdvancedList.BorderType)
+        txt4.Border = Resco.Controls.AdvancedList.BorderType.SingleBorder
         txt4.Bounds = New System.Drawing.Rectangle(197, 32, 20, 16)
         txt4.CellSource.ConstantData = "4"
         txt4.ForeColor = System.Drawing.Color.Black

@@ -84,7 +84,7 @@ Public Class frm_Lots
                 ' Ranks 1 to 4 map to cells 4 to 7, e.g. rank 2 marks cell 5.
                 .CellTemplates(CType(dtrSel("fldGroupRank"), Integer) + 3).BackColor = Color.Green
                 .CellTemplates(CType(dtrSel("fldGroupRank"), Integer) + 3).ForeColor = Color.Snow
-                .CellTemplates(CType(dtrSel("fldGroupRank"), Integer) + 3).Border = CType(2, Resco.Controls.AdvancedList.BorderType)
+                .CellTemplates(CType(dtrSel("fldGroupRank"), Integer) + 3).Border = Resco.Controls.AdvancedList.BorderType.Sunken
             End With
 
             ladvCups.DataRows.Add(newRow)
@@ -105,9 +105,9 @@ Public Class frm_Lots
         Cursor.Current = Cursors.WaitCursor
         For Each mRow In ladvCups.DataRows
             For Each mCell In ladvCups.Templates(mRow.CurrentTemplateIndex).CellTemplates
-                ' Border type 2 marks the chosen rank, and the saved value is that cell's text "1"
+                ' A Sunken border marks the chosen rank, and the saved value is that cell's text "1"
                 ' to "4". Every marked row is written, changed or not.
-                If mCell.Border = CType(2, Resco.Controls.AdvancedList.BorderType) Then
+                If mCell.Border = Resco.Controls.AdvancedList.BorderType.Sunken Then
                     selSQL = "UPDATE tblToss SET fldGroupRank = @GroupRank"
                     selSQL &= " WHERE fldYearID = @YearID"
                     selSQL &= " AND fldTeamID = @TeamID"
@@ -169,11 +169,11 @@ Public Class frm_Lots
                             If iCell = e.CellIndex Then
                                 e.DataRow.Template.CellTemplates(e.CellIndex).BackColor = Color.Green
                                 e.DataRow.Template.CellTemplates(e.CellIndex).ForeColor = Color.Snow
-                                e.DataRow.Template.CellTemplates(e.CellIndex).Border = CType(2, Resco.Controls.AdvancedList.BorderType)
+                                e.DataRow.Template.CellTemplates(e.CellIndex).Border = Resco.Controls.AdvancedList.BorderType.Sunken
                             Else
                                 e.DataRow.Template.CellTemplates(iCell).BackColor = Color.White
                                 e.DataRow.Template.CellTemplates(iCell).ForeColor = Color.Black
-                                e.DataRow.Template.CellTemplates(iCell).Border = CType(3, Resco.Controls.AdvancedList.BorderType)
+                                e.DataRow.Template.CellTemplates(iCell).Border = Resco.Controls.AdvancedList.BorderType.SingleBorder
                             End If
                         Next
 

@@ -21,7 +21,7 @@ Namespace Resco.Controls.AdvancedList
         BottomRight = 8
     End Enum
 
-    ' frm_Lots uses 2 (Sunken) to mark the chosen cell and 3 (SingleBorder) for a plain cell.
+    ' frm_Lots marks the chosen cell Sunken and a plain cell SingleBorder.
     Public Enum BorderType
         None = 0
         Bottom = 1
