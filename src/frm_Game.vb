@@ -18,14 +18,14 @@ Public Class frm_Game
     InitializeComponent()
 
     'Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
-    GameIDs = GameID
+    sGameID = GameID
 
   End Sub
 
 #End Region
 
 #Region " Deklaration "
-  Private GameIDs As String
+  Private sGameID As String
   Private GameType As String
   Private swEditable As Boolean = True
   Private currTeam As Team
@@ -65,7 +65,7 @@ Public Class frm_Game
     " AND tblGames.fldYearID = @YearID"
     qryCmd = New SqlCeCommand(strSQL, clsDBase.conDatabase)
     qryCmd.Parameters.AddWithValue("@LangID", LanguageID & "")
-    qryCmd.Parameters.AddWithValue("@GameID", CInt(GameIDs))
+    qryCmd.Parameters.AddWithValue("@GameID", CInt(sGameID))
     qryCmd.Parameters.AddWithValue("@YearID", wkCurrCup & "")
     qryRes = qryCmd.ExecuteReader()
     While qryRes.Read()
@@ -328,7 +328,7 @@ Public Class frm_Game
     ' The form closes with OK only when the update succeeds. Otherwise it stays open with the
     ' entered score.
     If clsMatches.UpdateGame(GameType, _
-                             CInt(GameIDs), _
+                             CInt(sGameID), _
                              CStr(pbxTeam1.Tag), _
                              CInt(lblTeam1Goals.Tag), _
                              CStr(pbxTeam2.Tag), _

@@ -11,7 +11,7 @@ Partial Class frm_Lots
     Friend WithEvents cmdBack As OpenNETCF.Windows.Forms.ButtonEx
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents detView As Resco.Controls.DetailView.DetailView
-    Friend WithEvents ladvCups As Resco.Controls.AdvancedList.AdvancedList
+    Friend WithEvents ladvTeams As Resco.Controls.AdvancedList.AdvancedList
     Friend WithEvents lblHeader As System.Windows.Forms.Label
     Friend WithEvents cmdSave As OpenNETCF.Windows.Forms.ButtonEx
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
@@ -46,7 +46,7 @@ Partial Class frm_Lots
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.lblHeader = New System.Windows.Forms.Label
-        Me.ladvCups = New Resco.Controls.AdvancedList.AdvancedList
+        Me.ladvTeams = New Resco.Controls.AdvancedList.AdvancedList
         '
         'cmdBack
         '
@@ -118,14 +118,14 @@ Partial Class frm_Lots
         Me.lblHeader.Location = New System.Drawing.Point(10, 6)
         Me.lblHeader.Size = New System.Drawing.Size(220, 20)
         '
-        'ladvCups
+        'ladvTeams
         '
-        Me.ladvCups.BackColor = System.Drawing.Color.Green
-        Me.ladvCups.Border = False
-        Me.ladvCups.GridColor = System.Drawing.Color.Black
-        Me.ladvCups.Location = New System.Drawing.Point(2, 34)
-        Me.ladvCups.SelectionMode = Resco.Controls.AdvancedList.SelectionMode.FullRow
-        Me.ladvCups.Size = New System.Drawing.Size(236, 260)
+        Me.ladvTeams.BackColor = System.Drawing.Color.Green
+        Me.ladvTeams.Border = False
+        Me.ladvTeams.GridColor = System.Drawing.Color.Black
+        Me.ladvTeams.Location = New System.Drawing.Point(2, 34)
+        Me.ladvTeams.SelectionMode = Resco.Controls.AdvancedList.SelectionMode.FullRow
+        Me.ladvTeams.Size = New System.Drawing.Size(236, 260)
         '
         'tmplHeader
         '
@@ -248,14 +248,14 @@ Partial Class frm_Lots
         tmplRows.CellTemplates.Add(txtGroup)
         tmplRows.Height = 48
         tmplRows.Name = "tmplRows"
-        Me.ladvCups.Templates.Add(tmplHeader)
-        Me.ladvCups.Templates.Add(tmplRows)
+        Me.ladvTeams.Templates.Add(tmplHeader)
+        Me.ladvTeams.Templates.Add(tmplRows)
         '
         'frm_Lots
         '
         Me.BackColor = System.Drawing.Color.Snow
         Me.ClientSize = New System.Drawing.Size(570, 344)
-        Me.Controls.Add(Me.ladvCups)
+        Me.Controls.Add(Me.ladvTeams)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.detView)
         Me.Controls.Add(Me.cmdBack)

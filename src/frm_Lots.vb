@@ -16,8 +16,8 @@ Public Class frm_Lots
 
         Application.DoEvents()
         LoadScreen()
-        ladvCups.Templates(0).CellTemplates(0).BackColor = Color.Black
-        ladvCups.Templates(0).CellTemplates(0).ForeColor = Color.Snow
+        ladvTeams.Templates(0).CellTemplates(0).BackColor = Color.Black
+        ladvTeams.Templates(0).CellTemplates(0).ForeColor = Color.Snow
         cmdBack.Image = frmMain.limg16.Images(1)
         cmdBack.ImageAlign = ContentAlignment.MiddleRight
         cmdBack.Text = clsLang.getMessage("cmd_Back")
@@ -50,7 +50,7 @@ Public Class frm_Lots
         nCmd1.Parameters.Add(New SqlCeParameter("@YearID", If(wkCurrCup, "")))
         If ShowType <> "All" Then nCmd1.Parameters.Add(New SqlCeParameter("@GroupID", If(ShowType, "")))
         dtrSel = nCmd1.ExecuteReader()
-        ladvCups.DataRows.Clear()
+        ladvTeams.DataRows.Clear()
         iPos = 2
         oldGroup = ""
         Do While dtrSel.Read()
@@ -61,13 +61,13 @@ Public Class frm_Lots
                 newGroup = New Resco.Controls.AdvancedList.Row(0, 0, 1)
                 newGroup(0) = clsLang.getMessage("lbl_Group") & " " & CType(dtrSel("fldGroupID"), String)
                 oldGroup = CType(dtrSel("fldGroupID"), String)
-                ladvCups.DataRows.Add(newGroup)
+                ladvTeams.DataRows.Add(newGroup)
             End If
             ' Each data row gets its own clone of the row template because the chosen rank is
             ' shown by changing cell template colours; a shared template would mark every row
             ' alike.
-            newTemplate = ladvCups.Templates(1).Clone
-            ladvCups.Templates.Insert(iPos, newTemplate)
+            newTemplate = ladvTeams.Templates(1).Clone
+            ladvTeams.Templates.Insert(iPos, newTemplate)
             ' Templates 0 and 1 are the header and base row, so clones start at index 2; the 10
             ' cells match the cells of tmplRows.
             newRow = New Resco.Controls.AdvancedList.Row(iPos, iPos, 10)
@@ -80,14 +80,14 @@ Public Class frm_Lots
             newRow(8) = dtrSel("fldTeamID")
             newRow(9) = dtrSel("fldGroupID")
 
-            With ladvCups.Templates(iPos)
+            With ladvTeams.Templates(iPos)
                 ' Ranks 1 to 4 map to cells 4 to 7, e.g. rank 2 marks cell 5.
                 .CellTemplates(CType(dtrSel("fldGroupRank"), Integer) + 3).BackColor = Color.Green
                 .CellTemplates(CType(dtrSel("fldGroupRank"), Integer) + 3).ForeColor = Color.Snow
                 .CellTemplates(CType(dtrSel("fldGroupRank"), Integer) + 3).Border = Resco.Controls.AdvancedList.BorderType.Sunken
             End With
 
-            ladvCups.DataRows.Add(newRow)
+            ladvTeams.DataRows.Add(newRow)
             iPos += 1
         Loop
         dtrSel.Close()
@@ -103,8 +103,8 @@ Public Class frm_Lots
         Dim nCmd1 As SqlCeCommand
         Dim tmpGroup As cls_Matches
         Cursor.Current = Cursors.WaitCursor
-        For Each mRow In ladvCups.DataRows
-            For Each mCell In ladvCups.Templates(mRow.CurrentTemplateIndex).CellTemplates
+        For Each mRow In ladvTeams.DataRows
+            For Each mCell In ladvTeams.Templates(mRow.CurrentTemplateIndex).CellTemplates
                 ' A Sunken border marks the chosen rank, and the saved value is that cell's text "1"
                 ' to "4". Every marked row is written, changed or not.
                 If mCell.Border = Resco.Controls.AdvancedList.BorderType.Sunken Then
@@ -112,7 +112,7 @@ Public Class frm_Lots
                     selSQL &= " WHERE fldYearID = @YearID"
                     selSQL &= " AND fldTeamID = @TeamID"
                     nCmd1 = New SqlCeCommand(selSQL, clsDBase.conDatabase)
-                    nCmd1.Parameters.Add(New SqlCeParameter("@GroupRank", If(CType(mCell(mRow, ladvCups.Templates(mRow.CurrentTemplateIndex).CellTemplates.IndexOf(mCell)), String), "")))
+                    nCmd1.Parameters.Add(New SqlCeParameter("@GroupRank", If(CType(mCell(mRow, ladvTeams.Templates(mRow.CurrentTemplateIndex).CellTemplates.IndexOf(mCell)), String), "")))
                     nCmd1.Parameters.Add(New SqlCeParameter("@YearID", If(wkCurrCup, "")))
                     nCmd1.Parameters.Add(New SqlCeParameter("@TeamID", If(CType(mRow(8), String), "")))
                     nCmd1.ExecuteNonQuery()
@@ -121,7 +121,7 @@ Public Class frm_Lots
                     selSQL &= " WHERE fldYearID = @YearID"
                     selSQL &= " AND fldTeamID = @TeamID"
                     nCmd1 = New SqlCeCommand(selSQL, clsDBase.conDatabase)
-                    nCmd1.Parameters.Add(New SqlCeParameter("@GroupRank", If(CType(mCell(mRow, ladvCups.Templates(mRow.CurrentTemplateIndex).CellTemplates.IndexOf(mCell)), String), "")))
+                    nCmd1.Parameters.Add(New SqlCeParameter("@GroupRank", If(CType(mCell(mRow, ladvTeams.Templates(mRow.CurrentTemplateIndex).CellTemplates.IndexOf(mCell)), String), "")))
                     nCmd1.Parameters.Add(New SqlCeParameter("@YearID", If(wkCurrCup, "")))
                     nCmd1.Parameters.Add(New SqlCeParameter("@TeamID", If(CType(mRow(8), String), "")))
                     nCmd1.ExecuteNonQuery()
@@ -143,7 +143,7 @@ Public Class frm_Lots
         DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub ladvCups_CellClick(ByVal sender As Object, ByVal e As Resco.Controls.AdvancedList.CellEventArgs) Handles ladvCups.CellClick
+    Private Sub ladvCups_CellClick(ByVal sender As Object, ByVal e As Resco.Controls.AdvancedList.CellEventArgs) Handles ladvTeams.CellClick
         If e.DataRow.TemplateIndex <> 0 Then
             Dim iCount As Integer = 0
             Dim mRow As Resco.Controls.AdvancedList.Row
@@ -151,7 +151,7 @@ Public Class frm_Lots
             Dim iCell, iCount2 As Integer
             ' Counts the data rows of the clicked team's group; header rows use template 0 and are
             ' skipped.
-            For Each mRow In ladvCups.DataRows
+            For Each mRow In ladvTeams.DataRows
                 If mRow.TemplateIndex <> 0 Then
                     If CType(mRow(9), String) = CType(e.DataRow(9), String) Then
                         iCount = iCount + 1

@@ -437,10 +437,10 @@ Public Class frm_Main
                             Cursor.Current = Cursors.Default
                         End If
                     Case 6
-                        Dim frm_Reset As frm_Cups
-                        frm_Reset = New frm_Cups(frm_Cups.ShowType.Change)
-                        clsfull = New clsFullScreen(frm_Reset)
-                        If frm_Reset.ShowDialog = Windows.Forms.DialogResult.OK Then LoadCup()
+                        Dim frm_Change As frm_Cups
+                        frm_Change = New frm_Cups(frm_Cups.ShowType.Change)
+                        clsfull = New clsFullScreen(frm_Change)
+                        If frm_Change.ShowDialog = Windows.Forms.DialogResult.OK Then LoadCup()
                     Case 7
                         Dim frm_Import As frm_Cups
                         frm_Import = New frm_Cups(frm_Cups.ShowType.Import)

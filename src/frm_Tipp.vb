@@ -242,7 +242,7 @@ Public Class frm_Tipp
 
         Dim Tha_cmd As SqlCeCommand
         Dim Tha_Rd As SqlCeDataReader = Nothing
-        Dim lookupDate As String = Nothing
+        Dim lookupFinType As String = Nothing
         Dim lookupGameType As String = Nothing
         Dim lookupGame As Integer
         Dim wkRow As Row
@@ -283,7 +283,7 @@ Public Class frm_Tipp
         Else
             wkHeaderRow = New Row(1, 1, 1)
             wkHeaderRow.Item(0) = clsLang.getMessage("lbl_Round16")
-            lookupDate = "8F"
+            lookupFinType = "8F"
             ladvFinals.DataRows.Add(wkHeaderRow)
         End If
 
@@ -310,18 +310,18 @@ Public Class frm_Tipp
             Else
                 ' The "8F" header is added before the loop. After that, a header is added at each
                 ' change of fldGameType, and the rows come ordered by date.
-                If lookupDate <> CType(Tha_Rd("fldGameType"), String) Then
-                    lookupDate = CType(Tha_Rd("fldGameType"), String)
-                    If lookupDate = "4F" Then
+                If lookupFinType <> CType(Tha_Rd("fldGameType"), String) Then
+                    lookupFinType = CType(Tha_Rd("fldGameType"), String)
+                    If lookupFinType = "4F" Then
                         wkHeaderRow = New Row(1, 1, 1)
                         wkHeaderRow.Item(0) = clsLang.getMessage("lbl_QuartFin")
-                    ElseIf lookupDate = "2F" Then
+                    ElseIf lookupFinType = "2F" Then
                         wkHeaderRow = New Row(1, 1, 1)
                         wkHeaderRow.Item(0) = clsLang.getMessage("lbl_SemiFin")
-                    ElseIf lookupDate = "3rd" Then
+                    ElseIf lookupFinType = "3rd" Then
                         wkHeaderRow = New Row(1, 1, 1)
                         wkHeaderRow.Item(0) = clsLang.getMessage("lbl_3rdPlace")
-                    ElseIf lookupDate = "Fin" Then
+                    ElseIf lookupFinType = "Fin" Then
                         wkHeaderRow = New Row(1, 1, 1)
                         wkHeaderRow.Item(0) = clsLang.getMessage("lbl_Final")
                     End If
